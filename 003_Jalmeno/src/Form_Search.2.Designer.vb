@@ -1,0 +1,51 @@
+Partial Class Form_Search
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox_SerchResult As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox_Search As System.Windows.Forms.GroupBox
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents GroupBox_Info As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBox_InfoOther As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_InfoActivity As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_InfoMain As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioButton_English As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_Russian As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_Armenian As System.Windows.Forms.RadioButton
+    Friend WithEvents Label_ResultCount As System.Windows.Forms.Label
+    Friend WithEvents RadioButton_EN As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_RU As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_AM As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox_WorkerCount As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBox_MembersCount As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox_PrivacyForm As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBox_PrivacyForm As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox_Offers As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox_TradeMark As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBox_TradeMark As WinForms.AutoComplete.Controls.AutoCompleteComboBox
+    Friend WithEvents GroupBox_URL As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox_URL As System.Windows.Forms.TextBox
+    Friend WithEvents Button_Reset As System.Windows.Forms.Button
+    Friend WithEvents Button_Find As System.Windows.Forms.Button
+    Friend WithEvents GroupBox_WorkingDays As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBox_Fri As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_Wed As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_Sat As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_Thu As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_Sun As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_Tue As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_Mon As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox_OrgName As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel_SearchCharacteristic As System.Windows.Forms.Panel
+    Friend WithEvents TextBox_CompanyName As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox_YearEstabl As System.Windows.Forms.GroupBox
+    Friend WithEvents ComboBox_YearEstTo As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox_YearEstFrom As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_YearEstTo As System.Windows.Forms.Label
+    Friend WithEvents Label_YearEstFrom As System.Windows.Forms.Label
+    Friend WithEvents GroupBox_CompanyExecutive As System.Windows.Forms.GroupBox
+    Friend WithEvents Label_CompanyExecutiveSurname As System.Windows.Forms.Label
+    Friend WithEvents Label_CompanyExecutiveName As System.Windows.Forms.Label
+    Friend WithEvents TextBox_CompanyExecutiveSurname As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_CompanyExecutiveName As System.Windows.Forms.TextBox
+End Class
