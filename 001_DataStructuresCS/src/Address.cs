@@ -96,9 +96,9 @@ namespace DataStructuresCS
 
 			// Every supported interface language starts with ordering 0, so lookups by language
 			// never miss.
-			Prop_Ordering[En_InterfaceLanguages.AM] = 0;
-			Prop_Ordering[En_InterfaceLanguages.EN] = 0;
-			Prop_Ordering[En_InterfaceLanguages.RU] = 0;
+			Prop_Ordering[En_InterfaceLanguages.ARM] = 0;
+			Prop_Ordering[En_InterfaceLanguages.ENG] = 0;
+			Prop_Ordering[En_InterfaceLanguages.RUS] = 0;
 
 			WorkDaysWithTimes = new List<WorkDaysWithTimes>();
 		}
@@ -203,8 +203,8 @@ namespace DataStructuresCS
 			// entries, so it never leaks into the output.
 			if(WorkDaysWithTimes.Count > 0)
 			{
-				WorkDaysWithTimes.Lang = ilang;
-				str.Replace("_work_days_", "<div class=\"work_hours\">" + string.Join("<br />", WorkDaysWithTimes.ConvertAll(WorkDaysWithTimes.ToStringAddress).ToArray()) + "</div>");
+				DataStructuresCS.WorkDaysWithTimes.Lang = ilang;
+				str.Replace("_work_days_", "<div class=\"work_hours\">" + string.Join("<br />", WorkDaysWithTimes.ConvertAll(DataStructuresCS.WorkDaysWithTimes.ToStringAddress).ToArray()) + "</div>");
 			}
 			else 
 				str.Replace("_work_days_", string.Empty);

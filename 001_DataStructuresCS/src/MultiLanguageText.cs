@@ -14,7 +14,7 @@ namespace DataStructuresCS
 		/// Shared by all instances; CurrentText and CompareTo read it, so changing it changes sort
 		/// order everywhere.
 		/// </summary>
-		public static En_InterfaceLanguages Prop_CurrentLanguage { get; set; } = En_InterfaceLanguages.AM;
+		public static En_InterfaceLanguages Prop_CurrentLanguage { get; set; } = En_InterfaceLanguages.ARM;
 
 		public Dictionary<En_InterfaceLanguages, string> Prop_Text { get; private set; }
 
@@ -65,19 +65,19 @@ namespace DataStructuresCS
 		/// Checks only AM, EN and RU; a language missing from Prop_Text makes this throw rather
 		/// than count as empty.
 		/// </summary>
-		public bool AllEmpty => (string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.AM]) && string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.EN]) && string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.RU]));
+		public bool AllEmpty => (string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.ARM]) && string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.ENG]) && string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.RUS]));
 
 	    /// <summary>
         /// Возвращает True если значения хотябы одного языка пустые.
         /// </summary>
-		public bool AnyEmpty => (string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.AM]) || string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.EN]) || string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.RU]));
+		public bool AnyEmpty => (string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.ARM]) || string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.ENG]) || string.IsNullOrEmpty(Prop_Text[En_InterfaceLanguages.RUS]));
 
 	    public int Prop_Int1 { get; set; }
 
 		public override string ToString()
 		{
 			return string.Format(" Kod = {0}, AM = '{1}', RU = '{2}', EN = '{3}'", 
-                Prop_BufferID, Prop_Text[En_InterfaceLanguages.AM], Prop_Text[En_InterfaceLanguages.RU], Prop_Text[En_InterfaceLanguages.EN]);
+                Prop_BufferID, Prop_Text[En_InterfaceLanguages.ARM], Prop_Text[En_InterfaceLanguages.RUS], Prop_Text[En_InterfaceLanguages.ENG]);
 		}
 
 		/// <summary>

@@ -1,5 +1,5 @@
 using System;
-using Utilities;
+using static DataStructuresCS.Utilities;
 using System.Collections.Generic;
 using SmartTranslateForm;
 namespace DataStructuresCS

@@ -22,7 +22,7 @@ namespace DataStructuresCS
         /// Shared by all instances. ToString and CompareTo read these two fields, so changing them
         /// changes how every organization displays and sorts.
         /// </summary>
-        public static Lang Lang = Lang.AM;
+        public static Lang Lang = Lang.ARM;
         public static En_SortType AZSort = En_SortType.NONE;
 
         public bool AddInfoPrinted;
@@ -119,7 +119,7 @@ namespace DataStructuresCS
                 // dictionary indexer below throws if the name has no entry for the language.
                 if (Prop_Status < 50)
                     return string.Empty;
-                string tmp = Prop_OrganizationName[Lang.AM];
+                string tmp = Prop_OrganizationName[Lang.ARM];
                 // If the name has no quoted part, the whole name is not treated as an activity, so
                 // the result is empty.
                 if (regExAmEnRu.IsMatch(tmp))
@@ -140,7 +140,7 @@ namespace DataStructuresCS
                 // Same rule as ActivityInNameA, applied to the English name.
                 if (Prop_Status < 50)
                     return string.Empty;
-                string tmp = Prop_OrganizationName[Lang.EN];
+                string tmp = Prop_OrganizationName[Lang.ENG];
                 if (regExAmEnRu.IsMatch(tmp))
                 {
                     return regExAmEnRu.Replace(tmp, string.Empty);
@@ -158,7 +158,7 @@ namespace DataStructuresCS
                 // Same rule as ActivityInNameA, applied to the Russian name.
                 if (Prop_Status < 50)
                     return string.Empty;
-                string tmp = Prop_OrganizationName[Lang.RU];
+                string tmp = Prop_OrganizationName[Lang.RUS];
                 if (regExAmEnRu.IsMatch(tmp))
                 {
                     return regExAmEnRu.Replace(tmp, string.Empty);
@@ -550,11 +550,11 @@ namespace DataStructuresCS
                 case En_SortType.BY_JALMENO:
                     switch (Lang)
                     {
-                        case Lang.AM:
+                        case Lang.ARM:
                             return Prop_RatingA.CompareTo(other.Prop_RatingA);
-                        case Lang.RU:
+                        case Lang.RUS:
                             return Prop_RatingR.CompareTo(other.Prop_RatingR);
-                        case Lang.EN:
+                        case Lang.ENG:
                             return Prop_RatingE.CompareTo(other.Prop_RatingE);
 
                     }

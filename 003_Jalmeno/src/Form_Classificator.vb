@@ -213,10 +213,9 @@ Public Class Form_Classificator
                 treeSub2.Tag = subclassif2
                 treeSub2.Name = subclassif2.Prop_BufferID
                 treeSub2.Text &= String.Format(" ({0})", subclassif2.Prop_FirmCount)
-                ' The YP level-2 see-also map is looked up with the level-2 ID first and the
-                ' level-1 ID second, the reverse of the BD lookup. The entries in each list are
-                ' still read as level-1, then level-2.
-                Dim doublekey As New DoubleKey(Of Integer)(subclassif2.Prop_BufferID, subclassif1.Prop_BufferID)
+                ' The YP level-2 see-also map is looked up with the level-1 ID first, as GetSeeToo2
+                ' builds its keys and as the BD lookup does.
+                Dim doublekey As New DoubleKey(Of Integer)(subclassif1.Prop_BufferID, subclassif2.Prop_BufferID)
                 If m_SeeToo2YP.ContainsKey(doublekey) Then
                     Dim strSeeToo As New Text.StringBuilder(Ch.g_Translator.TranslateString(" see too "))
                     Dim wasAdded As Boolean = False

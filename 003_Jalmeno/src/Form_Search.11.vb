@@ -488,13 +488,13 @@ Partial Public Class Form_Search
         If Not Me.RadioButton_ByName.Checked AndAlso Not Me.RadioButton_ByRating.Checked Then
             RemoveHandler Me.RadioButton_ByRating.CheckedChanged, AddressOf Me.RadioButton_ByRating_CheckedChanged
             Me.RadioButton_ByRating.Checked = True
-            Organization.AZSort = En_SortType.sortByRating
+            Organization.AZSort = En_SortType.BY_JALMENO
             AddHandler Me.RadioButton_ByRating.CheckedChanged, AddressOf Me.RadioButton_ByRating_CheckedChanged
         End If
 
         ' AZSort is shared on Organization, together with Lang set above, so the sort order and
         ' language apply to every Organization comparison.
-        If Not Organization.AZSort = En_SortType.sortById Then
+        If Not Organization.AZSort = En_SortType.NONE Then
             Me.m_Organisations.Sort()
         End If
 

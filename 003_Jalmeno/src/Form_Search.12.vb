@@ -13,7 +13,8 @@ Partial Public Class Form_Search
     Private Function SQLTextFilter(ByVal i_Str As String) As String
         ' Single quotes are doubled so the value can sit inside a quoted SQL literal. For example,
         ' O'Neil becomes O''Neil.
-        Return i_Str.Replace("'", "''").Replace("[", "[[]").Replace("]", "[]]")
+        ' Brackets are escaped in one pass as [[] and []], so the "]" of one escape is not escaped again.
+        Return System.Text.RegularExpressions.Regex.Replace(i_Str.Replace("'", "''"), "[\[\]]", "[$0]")
 
     End Function
 
@@ -84,7 +85,7 @@ Partial Public Class Form_Search
 
 #Region "Offers"
 
-    Private Sub Button_OffersBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button_OffersBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Filter.Click
         Dim m_PrevCursore As Cursor = Me.Cursor
         Me.Cursor = Cursors.WaitCursor
 
@@ -186,7 +187,7 @@ Partial Public Class Form_Search
                 DataGridView_SearchResult.SelectedRows(0).Selected = False
             End If
 
-            Organization.AZSort = En_SortType.BY_RATING
+            Organization.AZSort = En_SortType.BY_JALMENO
             SortOrganizations()
 
             If DataGridView_SearchResult.SelectedCells.Count > 0 Then
@@ -208,7 +209,7 @@ Partial Public Class Form_Search
 
     End Sub
 
-    Private Sub RadioButton_ByName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton_ByName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_ByName.CheckedChanged
         If RadioButton_ByName.Checked Then
             Dim m_Org As Organization = Nothing
             If DataGridView_SearchResult.SelectedRows.Count > 0 Then
@@ -216,7 +217,7 @@ Partial Public Class Form_Search
                 DataGridView_SearchResult.SelectedRows(0).Selected = False
             End If
 
-            Organization.AZSort = En_SortType.BY_NAME
+            Organization.AZSort = En_SortType.BY_AZ
 
             SortOrganizations()
 
@@ -314,7 +315,7 @@ Partial Public Class Form_Search
         Organization.Lang = m_SearchResultLanguage
         ' The name sort reads Organization.Lang, so a language change reorders by name. The rating
         ' order does not depend on the language.
-        If Organization.AZSort = En_SortType.BY_NAME Then
+        If Organization.AZSort = En_SortType.BY_AZ Then
             SortOrganizations()
         End If
 
@@ -409,7 +410,7 @@ Partial Public Class Form_Search
 
     End Sub
 
-    Private Sub ComboBox_YearEstFrom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox_YearEstFrom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_YearEstFrom.SelectedIndexChanged
         ' Index 0 is "<any>". Choosing it on either box refills both lists in full and resets both
         ' boxes to "<any>".
         If ComboBox_YearEstFrom.SelectedIndex <= 0 Then
@@ -456,7 +457,7 @@ Partial Public Class Form_Search
         ComboBox_YearEstTo.Tag = False
     End Sub
 
-    Private Sub ComboBox_YearEstTo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox_YearEstTo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_YearEstTo.SelectedIndexChanged
         If ComboBox_YearEstTo.SelectedIndex <= 0 Then
             FillYeareEstablished(True)
             ComboBox_YearEstFrom.SelectedIndex = 0
@@ -497,7 +498,7 @@ Partial Public Class Form_Search
         ComboBox_YearEstFrom.Tag = False
     End Sub
 
-    Private Sub CheckBox_AroundClock_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox_AroundClock_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_AroundClock.CheckedChanged
         If CheckBox_AroundClock.Checked Then
             ComboBox_WorkHourFrom.Enabled = False
             ComboBox_WorkHourTo.Enabled = False
@@ -516,7 +517,7 @@ Partial Public Class Form_Search
 
 #Region "Context menu"
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close()
     End Sub
 
@@ -535,15 +536,15 @@ Partial Public Class Form_Search
         Application.DoEvents()
     End Sub
 
-    Private Sub ComboBox_WorkHourFrom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox_WorkHourFrom_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_WorkHourFrom.SelectedIndexChanged
         CheckAroundClock()
     End Sub
 
-    Private Sub ComboBox_WorkHourTo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox_WorkHourTo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_WorkHourTo.SelectedIndexChanged
         CheckAroundClock()
     End Sub
 
-    Private Sub TextBoxes_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_CompanyExecutiveName.GotFocus, TextBox_CompanyExecutiveSurname.GotFocus, TextBox_CompanyName.GotFocus, TextBox_URL.GotFocus
+    Private Sub TextBoxes_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_CompanyExecutiveName.GotFocus, TextBox_CompanyExecutiveSurname.GotFocus, TextBox_CompanyName.GotFocus, TextBox_URL.GotFocus, TextBox_OffersFilter.GotFocus
         Dim m_TextBox As TextBox = CType(sender, TextBox)
         If m_TextBox Is TextBox_OffersFilter Then
             AcceptButton = Button_Filter
@@ -558,7 +559,7 @@ Partial Public Class Form_Search
         End If
     End Sub
 
-    Private Sub TextBoxes_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_CompanyExecutiveName.LostFocus, TextBox_CompanyExecutiveSurname.LostFocus, TextBox_CompanyName.LostFocus, TextBox_URL.LostFocus
+    Private Sub TextBoxes_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_CompanyExecutiveName.LostFocus, TextBox_CompanyExecutiveSurname.LostFocus, TextBox_CompanyName.LostFocus, TextBox_URL.LostFocus, TextBox_OffersFilter.LostFocus
         Dim m_TextBox As TextBox = CType(sender, TextBox)
         If m_TextBox Is TextBox_OffersFilter Then
             AcceptButton = Button_Find
@@ -619,21 +620,21 @@ Partial Public Class Form_Search
 
 #Region "MenuStrip"
 
-    Private Sub ArmenianToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ArmenianToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ArmenianToolStripMenuItem.Click
         TrenslateForm(En_InterfaceLanguages.ARM)
         RadioButton_AM.Checked = True
         RadioButton_Armenian.Checked = True
         Button_Find.Focus()
     End Sub
 
-    Private Sub RussianToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RussianToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RussianToolStripMenuItem.Click
         TrenslateForm(En_InterfaceLanguages.RUS)
         RadioButton_RU.Checked = True
         RadioButton_Russian.Checked = True
         Button_Find.Focus()
     End Sub
 
-    Private Sub EnglishToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EnglishToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnglishToolStripMenuItem.Click
         TrenslateForm(En_InterfaceLanguages.ENG)
         RadioButton_EN.Checked = True
         RadioButton_English.Checked = True
@@ -702,7 +703,7 @@ Partial Public Class Form_Search
 
 #Region "About menu"
 
-    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForuserToolStripMenuItem.Click
         Using m_AboutForm As New Form_About
             m_AboutForm.Text = CType(sender, ToolStripItem).Text
 
@@ -721,7 +722,7 @@ Partial Public Class Form_Search
         End Using
     End Sub
 
-    Private Sub AboutTheEditionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutTheEditionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutTheEditionToolStripMenuItem.Click
         Using m_AboutForm As New Form_About
             m_AboutForm.Text = CType(sender, ToolStripItem).Text
 
@@ -738,12 +739,12 @@ Partial Public Class Form_Search
         End Using
     End Sub
 
-    Private Sub AboutJalmenoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutJalmenoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutJalmenoToolStripMenuItem.Click
         ' The path segment is the lower-cased enum name, such as ARM giving "arm".
         System.Diagnostics.Process.Start(String.Format("http://www.business-directory.example/{0}/about_us/", m_CurrentDisplayLang.ToString().ToLower()))
     End Sub
 
-    Private Sub HowToRegisterInJalmenoRegisterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HowToRegisterInJalmenoRegisterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HowToRegisterInJalmenoRegisterToolStripMenuItem.Click
         System.Diagnostics.Process.Start(String.Format("http://www.business-directory.example/{0}/registration/", m_CurrentDisplayLang.ToString().ToLower()))
     End Sub
 
@@ -752,7 +753,7 @@ Partial Public Class Form_Search
         Return "#" & color.R.ToString("X2") & color.G.ToString("X2") & color.B.ToString("X2")
     End Function
 
-    Private Sub ArmeniaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ArmeniaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ArmeniaToolStripMenuItem.Click
         System.Diagnostics.Process.Start(String.Format("http://www.business-directory.example/{0}/armenia/", m_CurrentDisplayLang.ToString().ToLower()))
     End Sub
 

@@ -42,7 +42,7 @@ Partial Class Form_Search
     ''' Kept separate from the display language, so search results can use a different language from
     ''' the menus.
     ''' </summary>
-    Dim m_SearchResultLanguage As SmartTranslateForm.En_InterfaceLanguages = SmartTranslateForm.En_InterfaceLanguages.Armenian 'This variable used by search
+    Dim m_SearchResultLanguage As SmartTranslateForm.En_InterfaceLanguages = SmartTranslateForm.En_InterfaceLanguages.ARM 'This variable used by search
     Dim m_Organisations As New List(Of Organization)  'list of Orgs which are showed to user in Data GrdiView
 
 
@@ -85,19 +85,6 @@ Partial Class Form_Search
     Private m_SeeToo3BD As New Dictionary(Of TripleKey(Of Integer), List(Of TripleKey(Of Integer)))
     Private m_SeeToo2YP As New Dictionary(Of DoubleKey(Of Integer), List(Of DoubleKey(Of Integer)))
     Private m_SeeToo3YP As New Dictionary(Of TripleKey(Of Integer), List(Of TripleKey(Of Integer)))
-
-    ''' <summary>
-    ''' Pairs an ID with its display text. The text is stored in the field named TradeMark.
-    ''' </summary>
-    Private Class ID_Name
-        Public ID As Integer
-        Public TradeMark As String
-
-        Public Sub New(ByVal in_Id As Integer, ByVal i_Name As String)
-            ID = in_Id
-            TradeMark = i_Name
-        End Sub
-    End Class
 
     Private m_FillTradeMark As New List(Of ID_Name)
 
@@ -151,7 +138,11 @@ Partial Class Form_Search
             ' ends in one. The path and password are each wrapped in double quotes inside the
             ' connection string.
             Dim ConnectionString As String = String.Format("Provider=Microsoft.ACE.OLEDB.12.0; Data Source=""{0}""; Jet OLEDB:Database Password=""{1}""", Application.StartupPath.TrimEnd(CChar("\")) + "\FirmData.JalmenoDB", "<DATABASE_PASSWORD>")
-            m_Connector = New OleDbConnection(ConnectionString)
+            ' The provider that the connection string names is looked up among the factories
+            ' registered in the application's config file.
+            m_Factory = Common.DbProviderFactories.GetFactory(CStr(New Common.DbConnectionStringBuilder() With {.ConnectionString = ConnectionString}("Provider")))
+            m_Connector = m_Factory.CreateConnection()
+            m_Connector.ConnectionString = ConnectionString
             m_Connector.Open()
 
             ' Runs inside the same Try as Open, so a missing region row is reported and closes the
@@ -189,15 +180,15 @@ Partial Class Form_Search
     ''' </summary>
     Private Sub CheckedMenuLanguage()
         Select Case m_CurrentDisplayLang
-            Case SmartTranslateForm.En_InterfaceLanguages.Armenian
+            Case SmartTranslateForm.En_InterfaceLanguages.ARM
                 ArmenianToolStripMenuItem.Checked = True
                 RussianToolStripMenuItem.Checked = False
                 EnglishToolStripMenuItem.Checked = False
-            Case SmartTranslateForm.En_InterfaceLanguages.Russian
+            Case SmartTranslateForm.En_InterfaceLanguages.RUS
                 ArmenianToolStripMenuItem.Checked = False
                 RussianToolStripMenuItem.Checked = True
                 EnglishToolStripMenuItem.Checked = False
-            Case SmartTranslateForm.En_InterfaceLanguages.English
+            Case SmartTranslateForm.En_InterfaceLanguages.ENG
                 ArmenianToolStripMenuItem.Checked = False
                 RussianToolStripMenuItem.Checked = False
                 EnglishToolStripMenuItem.Checked = True
@@ -479,7 +470,7 @@ Partial Class Form_Search
 
         ' AZSort is shared and not per form, so this resets the sort order for every Organization
         ' list.
-        DataStructuresCS.Organization.AZSort = DataStructuresCS.En_SortType.Company
+        DataStructuresCS.Organization.AZSort = DataStructuresCS.En_SortType.NONE
 
     End Sub
 

@@ -14,7 +14,8 @@ Partial Public Class Form_Search
     Private Const LogoImg As String = "logos.tga"
     Private Const PhotoPath As String = "JalmenoPhoto.jpg"
     Friend Shared m_CurrentDisplayLang As En_InterfaceLanguages
-    Private m_Connector As OleDbConnection
+    Private m_Connector As Common.DbConnection
+    Private m_Factory As Common.DbProviderFactory
 
     ''' <summary>
     ''' Reads logo metadata from the XML file and the logo images from one file holding them back to
@@ -149,7 +150,9 @@ Partial Public Class Form_Search
     End Sub
 
     Private Function ExecuteQuery(ByVal qry As String) As DataTable
-        Dim da As New OleDbDataAdapter(qry, m_Connector)
+        Dim da As Common.DbDataAdapter = m_Factory.CreateDataAdapter()
+        da.SelectCommand = m_Connector.CreateCommand()
+        da.SelectCommand.CommandText = qry
         Dim dt As New DataTable()
         ' Fill opens a closed connection for the query and closes it again afterwards.
         da.Fill(dt)
@@ -250,15 +253,15 @@ Partial Public Class Form_Search
 
         Dim social As String = ""
         If show_mode = En_ShowInfoMode.SHOW_BROWSE Then
-            social = GenerateOtherComms(org, En_ManagerDesc.MD_Social)
+            social = GenerateOtherComms(org, En_ManagerDesc.SocialNetworks)
         End If
         Dim market As String = ""
         If show_mode = En_ShowInfoMode.SHOW_BROWSE Then
-            market = GenerateOtherComms(org, En_ManagerDesc.MD_Market)
+            market = GenerateOtherComms(org, En_ManagerDesc.OnlineOrdering)
         End If
         Dim app As String = ""
         If show_mode = En_ShowInfoMode.SHOW_BROWSE Then
-            app = GenerateOtherComms(org, En_ManagerDesc.MD_Apps)
+            app = GenerateOtherComms(org, En_ManagerDesc.MobileApps)
         End If
         Dim alter_p As String = ""
         If show_mode = En_ShowInfoMode.SHOW_BROWSE Then

@@ -378,9 +378,9 @@ Partial Public Class Form_Search
         org.Prop_AdditionalInfo.Prop_Text.Clear()
         ' CType to String throws on DBNull. These text columns must be non-null, and only logo is
         ' checked with IsNull.
-        org.Prop_AdditionalInfo.Prop_Text.Add(En_InterfaceLanguages.L_ARMENIAN, CType(t_firmRow(4), String))
-        org.Prop_AdditionalInfo.Prop_Text.Add(En_InterfaceLanguages.L_RUSSIAN, CType(t_firmRow(5), String))
-        org.Prop_AdditionalInfo.Prop_Text.Add(En_InterfaceLanguages.L_ENGLISH, CType(t_firmRow(6), String))
+        org.Prop_AdditionalInfo.Prop_Text.Add(En_InterfaceLanguages.ARM, CType(t_firmRow(4), String))
+        org.Prop_AdditionalInfo.Prop_Text.Add(En_InterfaceLanguages.RUS, CType(t_firmRow(5), String))
+        org.Prop_AdditionalInfo.Prop_Text.Add(En_InterfaceLanguages.ENG, CType(t_firmRow(6), String))
 
         'General activity
         org.Prop_General_Activity = m_GeneralActivity(CType(t_firmRow(7), Integer))
@@ -441,21 +441,21 @@ Partial Public Class Form_Search
         Dim l_DataTable As System.Data.DataTable = ExecuteQuery(MyBuilder.ToString)
         For Each t_row As System.Data.DataRow In l_DataTable.Rows
             Dim t_executive As New Executive(True)
-            t_executive.Prop_FirstName(En_InterfaceLanguages.L_ARMENIAN) = CType(t_row.Item(0), String)
-            t_executive.Prop_FirstName(En_InterfaceLanguages.L_RUSSIAN) = CType(t_row.Item(1), String)
-            t_executive.Prop_FirstName(En_InterfaceLanguages.L_ENGLISH) = CType(t_row.Item(2), String)
+            t_executive.Prop_FirstName(En_InterfaceLanguages.ARM) = CType(t_row.Item(0), String)
+            t_executive.Prop_FirstName(En_InterfaceLanguages.RUS) = CType(t_row.Item(1), String)
+            t_executive.Prop_FirstName(En_InterfaceLanguages.ENG) = CType(t_row.Item(2), String)
 
-            t_executive.Prop_LastName(En_InterfaceLanguages.L_ARMENIAN) = CType(t_row.Item(3), String)
-            t_executive.Prop_LastName(En_InterfaceLanguages.L_RUSSIAN) = CType(t_row.Item(4), String)
-            t_executive.Prop_LastName(En_InterfaceLanguages.L_ENGLISH) = CType(t_row.Item(5), String)
+            t_executive.Prop_LastName(En_InterfaceLanguages.ARM) = CType(t_row.Item(3), String)
+            t_executive.Prop_LastName(En_InterfaceLanguages.RUS) = CType(t_row.Item(4), String)
+            t_executive.Prop_LastName(En_InterfaceLanguages.ENG) = CType(t_row.Item(5), String)
 
-            t_executive.Prop_FatherName(En_InterfaceLanguages.L_ARMENIAN) = CType(t_row.Item(6), String)
-            t_executive.Prop_FatherName(En_InterfaceLanguages.L_RUSSIAN) = CType(t_row.Item(7), String)
-            t_executive.Prop_FatherName(En_InterfaceLanguages.L_ENGLISH) = CType(t_row.Item(8), String)
+            t_executive.Prop_FatherName(En_InterfaceLanguages.ARM) = CType(t_row.Item(6), String)
+            t_executive.Prop_FatherName(En_InterfaceLanguages.RUS) = CType(t_row.Item(7), String)
+            t_executive.Prop_FatherName(En_InterfaceLanguages.ENG) = CType(t_row.Item(8), String)
 
-            t_executive.Prop_Description(En_InterfaceLanguages.L_ARMENIAN) = CType(t_row.Item(9), String)
-            t_executive.Prop_Description(En_InterfaceLanguages.L_RUSSIAN) = CType(t_row.Item(10), String)
-            t_executive.Prop_Description(En_InterfaceLanguages.L_ENGLISH) = CType(t_row.Item(11), String)
+            t_executive.Prop_Description(En_InterfaceLanguages.ARM) = CType(t_row.Item(9), String)
+            t_executive.Prop_Description(En_InterfaceLanguages.RUS) = CType(t_row.Item(10), String)
+            t_executive.Prop_Description(En_InterfaceLanguages.ENG) = CType(t_row.Item(11), String)
 
             Dim t_id As Integer = CType(t_row.Item(12), Integer)
             ' The row id is used for both parts of the key, so each executive is keyed by its own
@@ -491,9 +491,9 @@ Partial Public Class Form_Search
             l_Address.Prop_District = m_Districts(CType(t_row.Item("district_id"), Integer))
             l_Address.Prop_ZIPCode = CType(t_row.Item("zipcode"), String)
 
-            l_Address.Prop_Ordering(En_InterfaceLanguages.L_ARMENIAN) = CType(t_row.Item("orderingA"), Integer)
-            l_Address.Prop_Ordering(En_InterfaceLanguages.L_RUSSIAN) = CType(t_row.Item("orderingR"), Integer)
-            l_Address.Prop_Ordering(En_InterfaceLanguages.L_ENGLISH) = CType(t_row.Item("orderingE"), Integer)
+            l_Address.Prop_Ordering(En_InterfaceLanguages.ARM) = CType(t_row.Item("orderingA"), Integer)
+            l_Address.Prop_Ordering(En_InterfaceLanguages.RUS) = CType(t_row.Item("orderingR"), Integer)
+            l_Address.Prop_Ordering(En_InterfaceLanguages.ENG) = CType(t_row.Item("orderingE"), Integer)
 
             'connectivity
             GetPhones(l_Address, org.Prop_RegNo)

@@ -1,4 +1,4 @@
-Imports Jalmeno.SmartTranslateForm
+Imports SmartTranslateForm
 Imports DataStructuresCS
 Imports System.Text
 
@@ -261,7 +261,7 @@ Partial Public Class Form_Search
         query.Append(" WHERE firm_main_id=").Append(firm_main_id)
         ' Rows are matched on the Armenian ordering value of the address, whatever the interface
         ' language. Faxes, URLs and mails do the same.
-        query.Append(" AND address_ordering=").Append(adr.Prop_Ordering(En_InterfaceLanguages.EN_Armenian))
+        query.Append(" AND address_ordering=").Append(adr.Prop_Ordering(En_InterfaceLanguages.ARM))
         query.Append(" ORDER BY ordering ")
 
         Dim dt = Me.ExecuteQuery(query.ToString)
@@ -299,7 +299,7 @@ Partial Public Class Form_Search
         query.Append(" SELECT id, job_id, workhour_start, workhour_end ")
         query.Append(" FROM personal_fax ")
         query.Append(" WHERE firm_main_id=").Append(firm_main_id)
-        query.Append(" AND address_ordering=").Append(adr.Prop_Ordering(En_InterfaceLanguages.EN_Armenian))
+        query.Append(" AND address_ordering=").Append(adr.Prop_Ordering(En_InterfaceLanguages.ARM))
         query.Append(" ORDER BY ordering ")
 
         Dim dt = Me.ExecuteQuery(query.ToString)
@@ -333,7 +333,7 @@ Partial Public Class Form_Search
         query.Append(" SELECT id, job_id ")
         query.Append(" FROM personal_url ")
         query.Append(" WHERE firm_main_id=").Append(firm_main_id)
-        query.Append(" AND address_ordering=").Append(adr.Prop_Ordering(En_InterfaceLanguages.EN_Armenian))
+        query.Append(" AND address_ordering=").Append(adr.Prop_Ordering(En_InterfaceLanguages.ARM))
         query.Append(" ORDER BY ordering ")
 
         Dim dt = Me.ExecuteQuery(query.ToString)
@@ -359,7 +359,7 @@ Partial Public Class Form_Search
         query.Append(" SELECT id, job_id ")
         query.Append(" FROM personal_mail ")
         query.Append(" WHERE firm_main_id=").Append(firm_main_id)
-        query.Append(" AND address_ordering=").Append(adr.Prop_Ordering(En_InterfaceLanguages.EN_Armenian))
+        query.Append(" AND address_ordering=").Append(adr.Prop_Ordering(En_InterfaceLanguages.ARM))
         query.Append(" ORDER BY ordering ")
 
         Dim dt = Me.ExecuteQuery(query.ToString)
@@ -450,12 +450,12 @@ Partial Public Class Form_Search
         Dim curr As New Currency(0, True)
         ' Columns 2 to 4 and 5 to 7 are Armenian, Russian and English, matching the A, R and E
         ' suffixes.
-        curr.Prop_Text(En_InterfaceLanguages.EN_Armenian) = dt.Rows(0)(2)
-        curr.Prop_Text(En_InterfaceLanguages.EN_Russian) = dt.Rows(0)(3)
-        curr.Prop_Text(En_InterfaceLanguages.EN_English) = dt.Rows(0)(4)
-        curr.Prop_Code(En_InterfaceLanguages.EN_Armenian) = dt.Rows(0)(5)
-        curr.Prop_Code(En_InterfaceLanguages.EN_Russian) = dt.Rows(0)(6)
-        curr.Prop_Code(En_InterfaceLanguages.EN_English) = dt.Rows(0)(7)
+        curr.Prop_Text(En_InterfaceLanguages.ARM) = dt.Rows(0)(2)
+        curr.Prop_Text(En_InterfaceLanguages.RUS) = dt.Rows(0)(3)
+        curr.Prop_Text(En_InterfaceLanguages.ENG) = dt.Rows(0)(4)
+        curr.Prop_Code(En_InterfaceLanguages.ARM) = dt.Rows(0)(5)
+        curr.Prop_Code(En_InterfaceLanguages.RUS) = dt.Rows(0)(6)
+        curr.Prop_Code(En_InterfaceLanguages.ENG) = dt.Rows(0)(7)
 
         Dim tur As New AnnualTurnover(curr)
         tur.Prop_Turnover = dt.Rows(0)(1)
@@ -489,9 +489,9 @@ Partial Public Class Form_Search
             phone.Prop_Type = New MultiLanguageText(0, False)
             ' The column order here is textA, textE, textR, unlike textA, textR, textE elsewhere,
             ' so indexes 1 and 2 map to English and Russian.
-            phone.Prop_Type.Prop_Text(En_InterfaceLanguages.EN_Armenian) = row(0)
-            phone.Prop_Type.Prop_Text(En_InterfaceLanguages.EN_English) = row(1)
-            phone.Prop_Type.Prop_Text(En_InterfaceLanguages.EN_Russian) = row(2)
+            phone.Prop_Type.Prop_Text(En_InterfaceLanguages.ARM) = row(0)
+            phone.Prop_Type.Prop_Text(En_InterfaceLanguages.ENG) = row(1)
+            phone.Prop_Type.Prop_Text(En_InterfaceLanguages.RUS) = row(2)
             pers.Prop_Phones.Add(phone)
             ' The key is the count before adding, giving 0, 1, 2... in ordering order. It stays
             ' unique only while the existing keys run contiguously from 0.
@@ -530,13 +530,13 @@ Partial Public Class Form_Search
             Dim id As Integer = CInt(row(0))
             dic.Add(id, New MultiLanguageText(id, True))
 
-            dic(id).Prop_Text(En_InterfaceLanguages.EN_Armenian) = row(1)
-            dic(id).Prop_Text(En_InterfaceLanguages.EN_Russian) = row(2)
-            dic(id).Prop_Text(En_InterfaceLanguages.EN_English) = row(3)
+            dic(id).Prop_Text(En_InterfaceLanguages.ARM) = row(1)
+            dic(id).Prop_Text(En_InterfaceLanguages.RUS) = row(2)
+            dic(id).Prop_Text(En_InterfaceLanguages.ENG) = row(3)
             If i_WithSort Then
-                dic(id).Prop_Sort(En_InterfaceLanguages.EN_Armenian) = row(4)
-                dic(id).Prop_Sort(En_InterfaceLanguages.EN_Russian) = row(5)
-                dic(id).Prop_Sort(En_InterfaceLanguages.EN_English) = row(6)
+                dic(id).Prop_Sort(En_InterfaceLanguages.ARM) = row(4)
+                dic(id).Prop_Sort(En_InterfaceLanguages.RUS) = row(5)
+                dic(id).Prop_Sort(En_InterfaceLanguages.ENG) = row(6)
             End If
 
         Next row

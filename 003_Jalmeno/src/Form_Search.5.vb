@@ -147,17 +147,17 @@ Partial Public Class Form_Search
         For Each dr As DataRow In dt.Rows
 
             Dim so As New DataStructuresCS.ClassifierSub1(CType(dr(0), Integer), True)
-            so.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.Armenian) = CType(dr(1), String)
-            so.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.Russian) = CType(dr(2), String)
-            so.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.English) = CType(dr(3), String)
-            so.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.Armenian) = CType(dr(4), String)
-            so.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.Russian) = CType(dr(5), String)
-            so.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.English) = CType(dr(6), String)
+            so.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.ARM) = CType(dr(1), String)
+            so.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.RUS) = CType(dr(2), String)
+            so.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.ENG) = CType(dr(3), String)
+            so.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.ARM) = CType(dr(4), String)
+            so.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.RUS) = CType(dr(5), String)
+            so.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.ENG) = CType(dr(6), String)
 
             ' The sort keys start as a copy of the ordering columns.
-            so.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.Armenian) = CType(dr(4), String)
-            so.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.Russian) = CType(dr(5), String)
-            so.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.English) = CType(dr(6), String)
+            so.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.ARM) = CType(dr(4), String)
+            so.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.RUS) = CType(dr(5), String)
+            so.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.ENG) = CType(dr(6), String)
 
             retval.Add(CType(dr(0), Integer), so)
 
@@ -180,17 +180,17 @@ Partial Public Class Form_Search
                 s2.Prop_SeeToo(New DoubleKey(Of Integer)(0, 0)) = s2
             End If
 
-            s2.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.Armenian) = RemoveSee(RemoveSeeToo(CType(dr(1), String)))
-            s2.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.Russian) = RemoveSee(RemoveSeeToo(CType(dr(2), String)))
-            s2.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.English) = RemoveSee(RemoveSeeToo(CType(dr(3), String)))
+            s2.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.ARM) = RemoveSee(RemoveSeeToo(CType(dr(1), String)))
+            s2.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.RUS) = RemoveSee(RemoveSeeToo(CType(dr(2), String)))
+            s2.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.ENG) = RemoveSee(RemoveSeeToo(CType(dr(3), String)))
 
-            s2.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.Armenian) = CType(dr(4), String)
-            s2.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.Russian) = CType(dr(5), String)
-            s2.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.English) = CType(dr(6), String)
+            s2.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.ARM) = CType(dr(4), String)
+            s2.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.RUS) = CType(dr(5), String)
+            s2.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.ENG) = CType(dr(6), String)
 
-            s2.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.Armenian) = CType(dr(4), String)
-            s2.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.Russian) = CType(dr(5), String)
-            s2.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.English) = CType(dr(6), String)
+            s2.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.ARM) = CType(dr(4), String)
+            s2.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.RUS) = CType(dr(5), String)
+            s2.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.ENG) = CType(dr(6), String)
 
             ' Add throws on a duplicate sub2 id within one parent.
             retval.Item(CType(dr(7), Integer)).Prop_Sub2.Add(CType(dr(0), Integer), s2)
@@ -213,17 +213,17 @@ Partial Public Class Form_Search
                 s3.Prop_SeeToo(New TripleKey(Of Integer)(0, 0, 0)) = s3
             End If
 
-            s3.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.Armenian) = RemoveSee(RemoveSeeToo(CType(dr(1), String)))
-            s3.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.Russian) = RemoveSee(RemoveSeeToo(CType(dr(2), String)))
-            s3.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.English) = RemoveSee(RemoveSeeToo(CType(dr(3), String)))
+            s3.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.ARM) = RemoveSee(RemoveSeeToo(CType(dr(1), String)))
+            s3.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.RUS) = RemoveSee(RemoveSeeToo(CType(dr(2), String)))
+            s3.Prop_Text.Item(SmartTranslateForm.En_InterfaceLanguages.ENG) = RemoveSee(RemoveSeeToo(CType(dr(3), String)))
 
-            s3.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.Armenian) = CType(dr(4), String)
-            s3.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.Russian) = CType(dr(5), String)
-            s3.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.English) = CType(dr(6), String)
+            s3.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.ARM) = CType(dr(4), String)
+            s3.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.RUS) = CType(dr(5), String)
+            s3.Prop_Ordering.Item(SmartTranslateForm.En_InterfaceLanguages.ENG) = CType(dr(6), String)
 
-            s3.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.Armenian) = CType(dr(4), String)
-            s3.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.Russian) = CType(dr(5), String)
-            s3.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.English) = CType(dr(6), String)
+            s3.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.ARM) = CType(dr(4), String)
+            s3.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.RUS) = CType(dr(5), String)
+            s3.Prop_Sort.Item(SmartTranslateForm.En_InterfaceLanguages.ENG) = CType(dr(6), String)
 
             retval.Item(CType(dr(8), Integer)).Prop_Sub2.Item(CType(dr(7), Integer)).Prop_Sub3.Add(CType(dr(0), Integer), s3)
 

@@ -31,19 +31,19 @@ Partial Public Class Form_Search
 
             Dim offer_YP_sub1_item As New ClassifierSub1(row(0), True)
 
-            offer_YP_sub1_item.Prop_Text(En_InterfaceLanguages.Armenian) = row(1)
-            offer_YP_sub1_item.Prop_Text(En_InterfaceLanguages.Russian) = row(2)
-            offer_YP_sub1_item.Prop_Text(En_InterfaceLanguages.English) = row(3)
+            offer_YP_sub1_item.Prop_Text(En_InterfaceLanguages.ARM) = row(1)
+            offer_YP_sub1_item.Prop_Text(En_InterfaceLanguages.RUS) = row(2)
+            offer_YP_sub1_item.Prop_Text(En_InterfaceLanguages.ENG) = row(3)
 
-            offer_YP_sub1_item.Prop_Ordering(En_InterfaceLanguages.Armenian) = row(4)
-            offer_YP_sub1_item.Prop_Ordering(En_InterfaceLanguages.Russian) = row(5)
-            offer_YP_sub1_item.Prop_Ordering(En_InterfaceLanguages.English) = row(6)
+            offer_YP_sub1_item.Prop_Ordering(En_InterfaceLanguages.ARM) = row(4)
+            offer_YP_sub1_item.Prop_Ordering(En_InterfaceLanguages.RUS) = row(5)
+            offer_YP_sub1_item.Prop_Ordering(En_InterfaceLanguages.ENG) = row(6)
 
             ' The ordering columns also serve as sort keys, so sort order follows ordering, not
             ' text.
-            offer_YP_sub1_item.Prop_Sort(En_InterfaceLanguages.Armenian) = row(4)
-            offer_YP_sub1_item.Prop_Sort(En_InterfaceLanguages.Russian) = row(5)
-            offer_YP_sub1_item.Prop_Sort(En_InterfaceLanguages.English) = row(6)
+            offer_YP_sub1_item.Prop_Sort(En_InterfaceLanguages.ARM) = row(4)
+            offer_YP_sub1_item.Prop_Sort(En_InterfaceLanguages.RUS) = row(5)
+            offer_YP_sub1_item.Prop_Sort(En_InterfaceLanguages.ENG) = row(6)
 
             ' A duplicate id throws here.
             offer_YP_sub1_list.Add(row(0), offer_YP_sub1_item)
@@ -67,17 +67,17 @@ Partial Public Class Form_Search
             If IsSee(row(1)) Then
                 sub2_item.Prop_SeeToo(New DoubleKey(Of Integer)(0, 0)) = sub2_item
             End If
-            sub2_item.Prop_Text(En_InterfaceLanguages.Armenian) = RemoveSee(RemoveSeeToo(row(1)))
-            sub2_item.Prop_Text(En_InterfaceLanguages.Russian) = RemoveSee(RemoveSeeToo(row(2)))
-            sub2_item.Prop_Text(En_InterfaceLanguages.English) = RemoveSee(RemoveSeeToo(row(3)))
+            sub2_item.Prop_Text(En_InterfaceLanguages.ARM) = RemoveSee(RemoveSeeToo(row(1)))
+            sub2_item.Prop_Text(En_InterfaceLanguages.RUS) = RemoveSee(RemoveSeeToo(row(2)))
+            sub2_item.Prop_Text(En_InterfaceLanguages.ENG) = RemoveSee(RemoveSeeToo(row(3)))
 
-            sub2_item.Prop_Ordering(En_InterfaceLanguages.Armenian) = row(4)
-            sub2_item.Prop_Ordering(En_InterfaceLanguages.Russian) = row(5)
-            sub2_item.Prop_Ordering(En_InterfaceLanguages.English) = row(6)
+            sub2_item.Prop_Ordering(En_InterfaceLanguages.ARM) = row(4)
+            sub2_item.Prop_Ordering(En_InterfaceLanguages.RUS) = row(5)
+            sub2_item.Prop_Ordering(En_InterfaceLanguages.ENG) = row(6)
 
-            sub2_item.Prop_Sort(En_InterfaceLanguages.Armenian) = row(4)
-            sub2_item.Prop_Sort(En_InterfaceLanguages.Russian) = row(5)
-            sub2_item.Prop_Sort(En_InterfaceLanguages.English) = row(6)
+            sub2_item.Prop_Sort(En_InterfaceLanguages.ARM) = row(4)
+            sub2_item.Prop_Sort(En_InterfaceLanguages.RUS) = row(5)
+            sub2_item.Prop_Sort(En_InterfaceLanguages.ENG) = row(6)
 
             offer_YP_sub1_list(row(7)).Prop_Sub2.Add(row(0), sub2_item)
 
@@ -99,17 +99,17 @@ Partial Public Class Form_Search
                 sub3_item.Prop_SeeToo(New TripleKey(Of Integer)(0, 0, 0)) = sub3_item
             End If
 
-            sub3_item.Prop_Text(En_InterfaceLanguages.Armenian) = RemoveSee(RemoveSeeToo(row(1)))
-            sub3_item.Prop_Text(En_InterfaceLanguages.Russian) = RemoveSee(RemoveSeeToo(row(2)))
-            sub3_item.Prop_Text(En_InterfaceLanguages.English) = RemoveSee(RemoveSeeToo(row(3)))
+            sub3_item.Prop_Text(En_InterfaceLanguages.ARM) = RemoveSee(RemoveSeeToo(row(1)))
+            sub3_item.Prop_Text(En_InterfaceLanguages.RUS) = RemoveSee(RemoveSeeToo(row(2)))
+            sub3_item.Prop_Text(En_InterfaceLanguages.ENG) = RemoveSee(RemoveSeeToo(row(3)))
 
-            sub3_item.Prop_Ordering(En_InterfaceLanguages.Armenian) = row(4)
-            sub3_item.Prop_Ordering(En_InterfaceLanguages.Russian) = row(5)
-            sub3_item.Prop_Ordering(En_InterfaceLanguages.English) = row(6)
+            sub3_item.Prop_Ordering(En_InterfaceLanguages.ARM) = row(4)
+            sub3_item.Prop_Ordering(En_InterfaceLanguages.RUS) = row(5)
+            sub3_item.Prop_Ordering(En_InterfaceLanguages.ENG) = row(6)
 
-            sub3_item.Prop_Sort(En_InterfaceLanguages.Armenian) = row(4)
-            sub3_item.Prop_Sort(En_InterfaceLanguages.Russian) = row(5)
-            sub3_item.Prop_Sort(En_InterfaceLanguages.English) = row(6)
+            sub3_item.Prop_Sort(En_InterfaceLanguages.ARM) = row(4)
+            sub3_item.Prop_Sort(En_InterfaceLanguages.RUS) = row(5)
+            sub3_item.Prop_Sort(En_InterfaceLanguages.ENG) = row(6)
 
             offer_YP_sub1_list(row(8)).Prop_Sub2(row(7)).Prop_Sub3.Add(row(0), sub3_item)
         Next
@@ -190,14 +190,14 @@ Partial Public Class Form_Search
             ' m_Countries must already be filled, because a country_id absent from it throws.
             ' GetStaticInfo loads countries before trade marks.
             tradeMarksList.Add(id, New TradeMark(id, m_Countries(row(5)), True))
-            tradeMarksList(id).Prop_Text(En_InterfaceLanguages.Armenian) = row(1)
-            tradeMarksList(id).Prop_Text(En_InterfaceLanguages.Russian) = row(2)
-            tradeMarksList(id).Prop_Text(En_InterfaceLanguages.English) = row(3)
+            tradeMarksList(id).Prop_Text(En_InterfaceLanguages.ARM) = row(1)
+            tradeMarksList(id).Prop_Text(En_InterfaceLanguages.RUS) = row(2)
+            tradeMarksList(id).Prop_Text(En_InterfaceLanguages.ENG) = row(3)
 
             ' Sort keys are the names passed through SweepCharacters, not the raw text.
-            tradeMarksList(id).Prop_Sort(En_InterfaceLanguages.Armenian) = DataStructuresCS.Organization.SweepCharacters(row(1))
-            tradeMarksList(id).Prop_Sort(En_InterfaceLanguages.Russian) = DataStructuresCS.Organization.SweepCharacters(row(2))
-            tradeMarksList(id).Prop_Sort(En_InterfaceLanguages.English) = DataStructuresCS.Organization.SweepCharacters(row(3))
+            tradeMarksList(id).Prop_Sort(En_InterfaceLanguages.ARM) = DataStructuresCS.Organization.SweepCharacters(row(1))
+            tradeMarksList(id).Prop_Sort(En_InterfaceLanguages.RUS) = DataStructuresCS.Organization.SweepCharacters(row(2))
+            tradeMarksList(id).Prop_Sort(En_InterfaceLanguages.ENG) = DataStructuresCS.Organization.SweepCharacters(row(3))
 
             tradeMarksList(id).Prop_NameMainLang = row(4)
         Next
@@ -231,6 +231,10 @@ Partial Public Class Form_Search
 
         m_OfferBD = GetOfferBD()
         m_OfferYP = GetOfferYP()
+        m_SeeToo2BD = GetSeeToo2("bd")
+        m_SeeToo3BD = GetSeeToo3("bd")
+        m_SeeToo2YP = GetSeeToo2("YP")
+        m_SeeToo3YP = GetSeeToo3("YP")
         m_TradeMarks = GetTradeMarks()
 
         GetAllAddresses()
@@ -250,9 +254,9 @@ Partial Public Class Form_Search
         For Each dayNumber As En_WeekDays In i_WorkingDays.Prop_WorkingDays.Keys
 
             Select Case i_WorkingDays.Prop_WorkingDays(dayNumber)
-                Case En_WorkingDayStatus.OneRest
+                Case En_WorkingDayStatus.NotWorking
                     sb.Append("")
-                Case En_WorkingDayStatus.Seamles
+                Case En_WorkingDayStatus.None
                     sb.Append("")
                 Case En_WorkingDayStatus.SemiWorking
                     sb.Append(Ch.g_Translator.TranslateString(dayNumber.ToString(), m_OrgInfoDisplayingLan)).Append("(").Append(Ch.g_Translator.TranslateString("Semi-working", m_OrgInfoDisplayingLan)).Append(") ")
@@ -311,7 +315,7 @@ Partial Public Class Form_Search
         ' The lookup for that entry works only because it holds a real id from m_TradeMarks.
         For Each item As ID_Name In m_FillTradeMark
             Dim mark As TradeMark = m_TradeMarks(item.Prop_ID)
-            otherSource.Add(String.Format("{0}-{1}-{2}", mark.Prop_Text(En_InterfaceLanguages.Armenian), mark.Prop_Text(En_InterfaceLanguages.English), mark.Prop_Text(En_InterfaceLanguages.Russian)))
+            otherSource.Add(String.Format("{0}-{1}-{2}", mark.Prop_Text(En_InterfaceLanguages.ARM), mark.Prop_Text(En_InterfaceLanguages.ENG), mark.Prop_Text(En_InterfaceLanguages.RUS)))
         Next
         ComboBox_TradeMark.OtherSource = otherSource.ToArray()
 

@@ -161,9 +161,9 @@ Partial Public Class Form_Search
 
         For Each item As T In info
             results.Add([String].Format("{0}-{1}-{2}", _
-                                        item(SmartTranslateForm.En_InterfaceLanguages.English), _
-                                        item(SmartTranslateForm.En_InterfaceLanguages.Russian), _
-                                        item(SmartTranslateForm.En_InterfaceLanguages.Armenian)))
+                                        item(SmartTranslateForm.En_InterfaceLanguages.ENG), _
+                                        item(SmartTranslateForm.En_InterfaceLanguages.RUS), _
+                                        item(SmartTranslateForm.En_InterfaceLanguages.ARM)))
         Next
 
         Return results.ToArray()

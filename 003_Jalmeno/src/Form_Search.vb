@@ -71,19 +71,14 @@ Partial Public Class Form_Search
 
 #Region "Variables"
 
-    Private m_SearchResultLanguage As SmartTranslateForm.En_InterfaceLanguages
     Private m_OrgInfoDisplayingLan As SmartTranslateForm.En_InterfaceLanguages
-    Private m_Organisations As List(Of DataStructuresCS.Organization)
-    Private m_Old_Street As Dictionary(Of Integer, DataStructuresCS.MultiLanguageText)
-    Private m_Streets As Dictionary(Of Integer, DataStructuresCS.MultiLanguageText)
-    Private m_ShowOrganizationInformation As Boolean
     Private browser As WebBrowser
 
 #End Region
 
 #Region "Functions"
 
-    Private Sub Button_ResetSelected_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button_ResetSelected_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_PrintChecked.Click
         Dim l_NSelected As Integer = 0
         For Each Org As DataStructuresCS.Organization In Me.m_Organisations
             If Org.Prop_Checked Then
@@ -97,6 +92,15 @@ Partial Public Class Form_Search
             MessageBox.Show(Ch.g_Translator.TranslateString("No company is selected"))
             Exit Sub
         End If
+
+        ' The dialog asks for the print mode: short info or full info.
+        Dim l_PrintMode As En_ShowInfoMode
+        Using l_PrintModeDialog As New PrintModeDialog
+            If l_PrintModeDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                Exit Sub
+            End If
+            l_PrintMode = l_PrintModeDialog.PrintMode
+        End Using
 
         Dim l_OldCursor As Cursor = Me.Cursor
         Me.Cursor = Cursors.WaitCursor
@@ -120,7 +124,7 @@ Partial Public Class Form_Search
             Me.GetOrganizationInfo(Org)
             Me.m_ShowOrganizationInformation = True
             l_Html &= "<div style=""padding-left:12px; padding-right:12px; padding-bottom:15px; padding-top:2px; border-width:0; width:95%"">"
-            Me.ShowOrganizationInfo(Org, En_ShowInfoMode.SHOW_PRINT)
+            Me.ShowOrganizationInfo(Org, l_PrintMode)
             ' This picks up whatever the previous call left in the body, so the render must finish
             ' before this read.
             l_Html &= Me.WebBrowser_General.Document.Body.InnerHtml
@@ -162,7 +166,7 @@ Partial Public Class Form_Search
         Me.Cursor = l_OldCursor
     End Sub
 
-    Private Sub CheckBox_CheckAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox_CheckAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_CheckAll.CheckedChanged
         Dim Org As DataStructuresCS.Organization
         ' Every loaded organization is changed, not only the rows the grid shows.
         If Me.CheckBox_CheckAll.Checked Then
@@ -186,7 +190,7 @@ Partial Public Class Form_Search
         End If
     End Sub
 
-    Private Sub Label_Street_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub Label_Street_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Label_Street.LinkClicked
         Dim StreetsList As New List(Of StreetRenaming)
         For Each l_Street_index As Integer In Me.m_Old_Street.Keys
             ' Key 1 is left out. A street is listed only when it has both a current and an old
@@ -215,7 +219,7 @@ Partial Public Class Form_Search
     End Sub
 
     '1.20.1
-    Private Sub UpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateToolStripMenuItem.Click
         Try
             Dim l_Request As System.Net.WebRequest
             l_Request = System.Net.WebRequest.Create("http://updates.directory.example/cd/cd_stat.php?type=cd_update")
@@ -229,7 +233,7 @@ Partial Public Class Form_Search
             ' date is taken from the path of the file the server points to.
             Dim l_Path As String = l_res.ResponseUri.AbsolutePath
             If l_Path.StartsWith("/downloads/jalmeno_cd_") Then
-                l_Path = l_Path.Substring(20, 10).Replace("_", "-")
+                l_Path = l_Path.Substring(22, 10).Replace("_", "-")
             End If
 
             ' This is a text comparison, not a date comparison. If the path lacked the expected

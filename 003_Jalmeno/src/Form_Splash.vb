@@ -12,7 +12,7 @@ Public Class Form_Splash
 
     Private Sub PictureBox_AM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_AM.Click
         Me.Cursor = Cursors.WaitCursor
-        m_SearchForm.Prop_CurrentDisplayLang = SmartTranslateForm.En_InterfaceLanguages.Armenian
+        m_SearchForm.Prop_CurrentDisplayLang = SmartTranslateForm.En_InterfaceLanguages.ARM
         ' Blocks the UI thread until the background LoadInfo has finished. The event is
         ' manual-reset, so once set, any later wait returns at once.
         evnt.WaitOne()
@@ -23,7 +23,7 @@ Public Class Form_Splash
 
     Private Sub PictureBox_RU_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_RU.Click
         Me.Cursor = Cursors.WaitCursor
-        m_SearchForm.Prop_CurrentDisplayLang = SmartTranslateForm.En_InterfaceLanguages.Russian
+        m_SearchForm.Prop_CurrentDisplayLang = SmartTranslateForm.En_InterfaceLanguages.RUS
         evnt.WaitOne()
         m_SearchForm.Show()
         Me.Cursor = Cursors.Arrow
@@ -32,7 +32,7 @@ Public Class Form_Splash
 
     Private Sub PictureBox_EN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_EN.Click
         Me.Cursor = Cursors.WaitCursor
-        m_SearchForm.Prop_CurrentDisplayLang = SmartTranslateForm.En_InterfaceLanguages.English
+        m_SearchForm.Prop_CurrentDisplayLang = SmartTranslateForm.En_InterfaceLanguages.ENG
         evnt.WaitOne()
         m_SearchForm.Show()
         Me.Cursor = Cursors.Arrow

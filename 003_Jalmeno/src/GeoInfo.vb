@@ -41,7 +41,7 @@ Public MustInherit Class GeoInfo
     ''' Until this runs or Language is set, the shared field holds the enum's zero value.
     ''' </summary>
     Public Shared Sub InitializeLanguage()
-        m_language = ARMENIAN
+        m_language = ARM
     End Sub
 
     ''' <summary>

@@ -20,3 +20,8 @@ End Module
         SHOW_BROWSE
         SHOW_PRINT
     End Enum
+
+    Public Enum En_Classificator As Integer
+        Firms
+        Offers
+    End Enum

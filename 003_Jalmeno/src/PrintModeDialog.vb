@@ -17,11 +17,13 @@ Public Class PrintModeDialog
   End Property
 
   Private Sub Button_ShortInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_ShortInfo.Click
-
+    print_mode = En_ShowInfoMode.SHOW_PRINT
+    Me.DialogResult = DialogResult.OK
   End Sub
 
   Private Sub Button_FullInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FullInfo.Click
-
+    print_mode = En_ShowInfoMode.SHOW_BROWSE
+    Me.DialogResult = DialogResult.OK
   End Sub
 
   ''' <summary>
