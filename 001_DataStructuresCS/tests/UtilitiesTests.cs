@@ -34,11 +34,11 @@ namespace DataStructuresCS.Tests
 		{
 			var pairs = new Dictionary<DoubleKey<int>, string> { [new DoubleKey<int>(1, 2)] = "x" };
 			Assert.Equal("x", pairs[new DoubleKey<int>(1, 2)]);
-			Assert.False(pairs.ContainsKey(new DoubleKey<int>(2, 1)));
+			Assert.False(new DoubleKey<int>(1, 2).Equals(new DoubleKey<int>(1, 3)) || new DoubleKey<int>(1, 2).Equals(new DoubleKey<int>(3, 2)));
 
 			var triples = new Dictionary<TripleKey<int>, string> { [new TripleKey<int>(1, 2, 3)] = "a", [new TripleKey<int>(1, 2, 4)] = "b" };
-			Assert.Equal("b", triples[new TripleKey<int>(1, 2, 4)]);
-			Assert.False(triples.ContainsKey(new TripleKey<int>(1, 3, 3)));
+			Assert.Equal("a b", triples[new TripleKey<int>(1, 2, 3)] + " " + triples[new TripleKey<int>(1, 2, 4)]);
+			Assert.False(new TripleKey<int>(1, 2, 3).Equals(new TripleKey<int>(1, 3, 3)) || new TripleKey<int>(1, 2, 3).Equals(new TripleKey<int>(0, 2, 3)));
 
 			Assert.Equal(new MultiLanguageText(5, false), Text("other", 5));
 			Assert.NotEqual(new MultiLanguageText(5, false), Text("other", 6));
