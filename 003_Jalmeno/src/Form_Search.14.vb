@@ -418,8 +418,6 @@ Partial Class Form_Search
         Label_OfferYPCount.Text = SmartTranslateForm.Ch.g_Translator.TranslateString("any", m_CurrentDisplayLang)
         Label_OfferYPCount.ForeColor = SystemColors.WindowText
 
-        TextBox_OffersFilter.Text = SmartTranslateForm.Ch.g_Translator.TranslateString("any", m_CurrentDisplayLang)
-
         FillAddresses()
 
         ResetTextBox(Me.TextBox_URL)

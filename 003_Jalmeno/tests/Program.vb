@@ -1,10 +1,10 @@
 Imports SmartTranslateForm
 
-''' <summary>
-''' Starts the search form as the splash does: the translator loaded, LoadInfo, the language
-''' chosen, then Show.
-''' </summary>
 Public Module Program
+    ''' <summary>
+    ''' Starts the search form as the splash does: the translator loaded, LoadInfo, the language
+    ''' chosen, then Show.
+    ''' </summary>
     Public Function StartSearchForm(ByVal lang As En_InterfaceLanguages) As Form_Search
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         ' The program opens the database beside its executable, which in a test run is the test host.
@@ -15,5 +15,35 @@ Public Module Program
         form.Prop_CurrentDisplayLang = lang
         form.Show()
         Return form
+    End Function
+
+    ''' <summary>
+    ''' Runs act and answers the first dialog of type T (other than the search form) that opens
+    ''' meanwhile, as a user would.
+    ''' </summary>
+    Public Sub AnswerDialog(Of T As Form)(ByVal act As Action, ByVal answer As Action(Of T))
+        Using timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim dialog As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) Not TypeOf f Is Form_Search)
+                                       If dialog IsNot Nothing Then
+                                           timer.Stop()
+                                           answer(dialog)
+                                       End If
+                                   End Sub
+            timer.Start()
+            act()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Presses Find and returns the registration numbers in the result grid, in its order.
+    ''' </summary>
+    Public Function Organisations(ByVal form As Form_Search) As List(Of DataStructuresCS.Organization)
+        Return CType(GetType(Form_Search).GetField("m_Organisations", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), List(Of DataStructuresCS.Organization))
+    End Function
+
+    Public Function Found(ByVal form As Form_Search) As Integer()
+        form.Button_Find.PerformClick()
+        Return form.DataGridView_SearchResult.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r.DataBoundItem, DataStructuresCS.Organization).Prop_RegNo).ToArray()
     End Function
 End Module

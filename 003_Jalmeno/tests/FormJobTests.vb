@@ -1,0 +1,136 @@
+Imports SmartTranslateForm
+Imports SmartTranslateForm.Ch
+
+<Collection("Form_Search")>
+Public Class FormJobTests
+    <Fact>
+    Public Sub LanguageMenuRetitlesTheWholeFormByItsTags()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            For Each item In {Tuple.Create(form.ArmenianToolStripMenuItem, En_InterfaceLanguages.ARM), Tuple.Create(form.RussianToolStripMenuItem, En_InterfaceLanguages.RUS)}
+                item.Item1.PerformClick()
+                Assert.Equal(g_Translator.TranslateString("SEARCH RESULTS", item.Item2), form.GroupBox_SerchResult.Text)
+                Assert.Equal(g_Translator.TranslateString("Find", item.Item2), form.Button_Find.Text)
+                Assert.Equal(g_Translator.TranslateString("File", item.Item2), form.FileToolStripMenuItem.Text)
+                Assert.Equal(g_Translator.TranslateString("Armenian", item.Item2), form.RadioButton_Armenian.Text)
+                Assert.True(item.Item1.Checked)
+            Next
+            Assert.NotEqual(form.GroupBox_SerchResult.Text, g_Translator.TranslateString("SEARCH RESULTS", En_InterfaceLanguages.ENG))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OffersChosenInTheClassifierNarrowTheSearchAndItsTreeShowsSeeToo()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            Dim tourismText As String = Nothing
+            AnswerDialog(Of Form_Classificator)(AddressOf form.Button_Filter.PerformClick,
+                Sub(dialog)
+                    Dim bd As TreeNode = dialog.TreeView_Offers.Nodes(0)
+                    Dim yp As TreeNode = dialog.TreeView_Offers.Nodes(1)
+                    bd.Checked = False
+                    yp.Checked = False
+                    Dim sub2 = bd.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).ToList()
+                    tourismText = sub2.Single(Function(n) CType(n.Tag, DataStructuresCS.ClassifierSub2).Prop_BufferID = 21).Text
+                    ' Fish processing: only Sevan Fish.
+                    sub2.Single(Function(n) CType(n.Tag, DataStructuresCS.ClassifierSub2).Prop_BufferID = 13).Checked = True
+                    dialog.Button_OK.PerformClick()
+                End Sub)
+            Assert.Contains(g_Translator.TranslateString(" see too "), tourismText)
+            Assert.Contains("Transport", tourismText)
+            Assert.Equal({1002}, Found(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SortByNameAndByRatingReorderTheResults()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            form.RadioButton_AM.Checked = True
+            form.TextBox_CompanyName.Text = "a"
+            Found(form)
+            Dim orgs As List(Of DataStructuresCS.Organization) = Organisations(form)
+            Assert.True(orgs.Count > 5)
+            form.RadioButton_ByName.Checked = True
+            Assert.Equal(orgs.OrderBy(Function(o) o.Prop_Sort(En_InterfaceLanguages.ARM), StringComparer.OrdinalIgnoreCase).Select(Function(o) o.Prop_RegNo), orgs.Select(Function(o) o.Prop_RegNo))
+            form.RadioButton_ByRating.Checked = True
+            Assert.Equal(orgs.OrderBy(Function(o) o.Prop_RatingA).Select(Function(o) o.Prop_RegNo), orgs.Select(Function(o) o.Prop_RegNo))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AroundTheClockDisablesTheHoursAndMidnightToMidnightTicksIt()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            form.CheckBox_AroundClock.Checked = True
+            Assert.False(form.ComboBox_WorkHourFrom.Enabled)
+            form.CheckBox_AroundClock.Checked = False
+            Assert.True(form.ComboBox_WorkHourTo.Enabled)
+            ' Index 1 is 00:00, after "<any>".
+            form.ComboBox_WorkHourFrom.SelectedIndex = 1
+            form.ComboBox_WorkHourTo.SelectedIndex = 1
+            Assert.True(form.CheckBox_AroundClock.Checked)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub YearRangeKeepsFromNotAfterTo()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            form.ComboBox_YearEstFrom.SelectedIndex = form.ComboBox_YearEstFrom.Items.IndexOf(1920)
+            Assert.Equal(1920, form.ComboBox_YearEstTo.Items(1))
+            form.ComboBox_YearEstTo.SelectedIndex = form.ComboBox_YearEstTo.Items.IndexOf(1930)
+            Assert.Equal(1930, form.ComboBox_YearEstFrom.Items(form.ComboBox_YearEstFrom.Items.Count - 1))
+            Assert.Equal(1920, form.ComboBox_YearEstFrom.SelectedItem)
+            Assert.Equal({1020}, Found(form))
+            form.ComboBox_YearEstFrom.SelectedIndex = 0
+            Assert.Equal(0, form.ComboBox_YearEstTo.SelectedIndex)
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub ThePrintModeChosenReachesThePrintedPage(ByVal fullInfo As Boolean)
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            form.TextBox_CompanyName.Text = "Bakery"
+            Assert.Equal({1001}, Found(form))
+            form.CheckBox_CheckAll.Checked = True
+            AnswerDialog(Of PrintModeDialog)(
+                Sub() Assert.Throws(Of NotImplementedException)(AddressOf form.Button_PrintChecked.PerformClick),
+                Sub(dialog) If fullInfo Then dialog.Button_FullInfo.PerformClick() Else dialog.Button_ShortInfo.PerformClick())
+            Dim page As String = GetType(Form_Search).GetField("browser", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form).DocumentText
+            Assert.Contains("Ararat Bakery", page)
+            Assert.Equal(fullInfo, page.Contains(g_Translator.TranslateString("info_activity_text", En_InterfaceLanguages.ENG)))
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("jalmeno_cd_2026_08_01.zip", "New Version Title", 2)>
+    <InlineData("jalmeno_cd_2026_01_15.zip", "No New Version Title", 1)>
+    Public Sub TheUpdateCheckAsksTheServerForTheNewestEdition(ByVal edition As String, ByVal caption As String, ByVal buttons As Integer)
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(IO.Path.Combine(folder, edition), "edition")
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        listener.Stop()
+        Using server As Process = Process.Start(New ProcessStartInfo("mono", String.Format("UpdateServer.exe {0} ""{1}""", port, folder)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            server.StandardOutput.ReadLine()
+            Dim oldProxy = Net.WebRequest.DefaultWebProxy
+            Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & port)
+            Try
+                Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+                    Dim shown As String = Nothing, shownButtons As Integer
+                    AnswerDialog(Of Form)(AddressOf form.UpdateToolStripMenuItem.PerformClick,
+                        Sub(box)
+                            shown = box.Text
+                            shownButtons = box.Controls.OfType(Of Button)().Count()
+                            box.DialogResult = DialogResult.No
+                        End Sub)
+                    Assert.Equal(g_Translator.TranslateString(caption), shown)
+                    Assert.Equal(buttons, shownButtons)
+                End Using
+            Finally
+                Net.WebRequest.DefaultWebProxy = oldProxy
+                server.Kill()
+            End Try
+        End Using
+    End Sub
+End Class
