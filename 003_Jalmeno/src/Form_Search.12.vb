@@ -361,7 +361,9 @@ Partial Public Class Form_Search
             ' company is not in the current results.
             Dim m_Index As Integer = m_Organisations.IndexOf(New Organization(CInt(m_URL)))
             If m_Index >= 0 Then
-                DataGridView_SearchResult(0, m_Index).Selected = True
+                ' The whole row is selected, so the grid's selection names only this company.
+                DataGridView_SearchResult.ClearSelection()
+                DataGridView_SearchResult.Rows(m_Index).Selected = True
             Else
                 e.Cancel = True
             End If
