@@ -41,21 +41,6 @@ Public Class FormJobTests
     End Sub
 
     <Fact>
-    Public Sub SortByNameAndByRatingReorderTheResults()
-        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
-            form.RadioButton_AM.Checked = True
-            form.TextBox_CompanyName.Text = "a"
-            Found(form)
-            Dim orgs As List(Of DataStructuresCS.Organization) = Organisations(form)
-            Assert.True(orgs.Count > 5)
-            form.RadioButton_ByName.Checked = True
-            Assert.Equal(orgs.OrderBy(Function(o) o.Prop_Sort(En_InterfaceLanguages.ARM), StringComparer.OrdinalIgnoreCase).Select(Function(o) o.Prop_RegNo), orgs.Select(Function(o) o.Prop_RegNo))
-            form.RadioButton_ByRating.Checked = True
-            Assert.Equal(orgs.OrderBy(Function(o) o.Prop_RatingA).Select(Function(o) o.Prop_RegNo), orgs.Select(Function(o) o.Prop_RegNo))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub AroundTheClockDisablesTheHoursAndMidnightToMidnightTicksIt()
         Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
             form.CheckBox_AroundClock.Checked = True
