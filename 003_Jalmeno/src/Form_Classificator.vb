@@ -383,11 +383,11 @@ Public Class Form_Classificator
         m_SelectedOffersYP.Clear()
 
         ' Nodes(0) and Nodes(1) are read by position. The IDs go into the list held in each root's
-        ' Tag, which FillTree sets.
+        ' Tag, which FillTree sets; Nodes(0) is the Yellow Pages root when no BD node is shown.
         If TreeView_Offers.Nodes.Count > 0 Then
             If TreeView_Offers.Nodes(0).Checked Then
-                ' A checked root returns every level-3 ID of that directory, whether shown or not.
-                CType(TreeView_Offers.Nodes(0).Tag, List(Of Integer)).AddRange(AllToList(m_OfferBD.Values))
+                ' A checked root returns every level-3 ID of its own directory, whether shown or not.
+                CType(TreeView_Offers.Nodes(0).Tag, List(Of Integer)).AddRange(AllToList(If(TreeView_Offers.Nodes(0).Tag Is m_SelectedOffersBD, m_OfferBD, m_OfferYP).Values))
             Else
                 For Each subNode1 As TreeNode In CType(TreeView_Offers.Nodes(0), TreeNode).Nodes
                     If subNode1.Checked Then

@@ -265,9 +265,11 @@ Partial Public Class Form_Search
         End If
 
         ' Column 0 is the check column. The flag is toggled on the Organization itself, and header
-        ' clicks (RowIndex -1) are ignored.
+        ' clicks (RowIndex -1) are ignored. The column is read-only, so the grid writes no cell
+        ' value back over the flag; InvalidateCell redraws the cell from it.
         If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 Then
             m_Organisations(e.RowIndex).Prop_Checked = Not m_Organisations(e.RowIndex).Prop_Checked
+            DataGridView_SearchResult.InvalidateCell(e.ColumnIndex, e.RowIndex)
         End If
 
     End Sub

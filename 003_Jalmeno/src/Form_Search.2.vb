@@ -122,9 +122,9 @@ Partial Public Class Form_Search
         RemoveHandler DataGridView_SearchResult.SelectionChanged, AddressOf DataGridView_SearchResult_SelectionChanged
         DataGridView_SearchResult.DataSource = m_Organisations.ToArray()
         AddHandler DataGridView_SearchResult.SelectionChanged, AddressOf DataGridView_SearchResult_SelectionChanged
-        ' The grid selects its first cell on binding; clearing it leaves no company picked.
+        ' The grid selects its first row on binding; clearing it leaves no company picked.
         If DataGridView_SearchResult.SelectedCells.Count > 0 Then
-            DataGridView_SearchResult.SelectedCells(0).Selected = False
+            DataGridView_SearchResult.ClearSelection()
         End If
         Me.Label_ResultCount.Font = New System.Drawing.Font(Me.Label_ResultCount.Font, FontStyle.Bold)
         Me.Label_ResultCount.Text = Ch.g_Translator.TranslateString("Advertisment givers")

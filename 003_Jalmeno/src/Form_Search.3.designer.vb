@@ -215,6 +215,7 @@ Partial Class Form_Search
         Me.ColumnChecked.DataPropertyName = "Prop_Checked"
         Me.ColumnChecked.HeaderText = ""
         Me.ColumnChecked.Name = "ColumnChecked"
+        Me.ColumnChecked.ReadOnly = True
         '
         'Column1
         '

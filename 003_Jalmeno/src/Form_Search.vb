@@ -232,6 +232,9 @@ Partial Public Class Form_Search
             ' The final response URI is read here, after any redirects were followed. The edition
             ' date is taken from the path of the file the server points to.
             Dim l_Path As String = l_res.ResponseUri.AbsolutePath
+            ' The address is kept and the response closed, so its connection goes back to the pool.
+            Dim l_Uri As System.Uri = l_res.ResponseUri
+            l_res.Close()
             If l_Path.StartsWith("/downloads/jalmeno_cd_") Then
                 l_Path = l_Path.Substring(22, 10).Replace("_", "-")
             End If
@@ -240,7 +243,6 @@ Partial Public Class Form_Search
             ' prefix, the whole path is compared as it is.
             If ThisVersion < l_Path Then
                 If MessageBox.Show(Ch.g_Translator.TranslateString("New Version"), Ch.g_Translator.TranslateString("New Version Title"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-                    Dim l_Uri As System.Uri = l_res.ResponseUri
                     ' Only an absolute http or https address is handed to the shell. Any other
                     ' scheme or a relative URI is silently not opened.
                     If l_Uri.IsAbsoluteUri AndAlso (l_Uri.Scheme = System.Uri.UriSchemeHttp OrElse l_Uri.Scheme = System.Uri.UriSchemeHttps) Then

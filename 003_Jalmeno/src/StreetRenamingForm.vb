@@ -94,6 +94,7 @@ Public Class StreetRenamingForm
     If Not strRem Is Nothing Then
       For i As Int32 = 0 To m_streets.Count - 1
         If strRem.ID = m_streets(i).ID Then
+          DataGridView_Streets.ClearSelection()
           DataGridView_Streets.Rows(i).Selected = True
           Exit For
         End If

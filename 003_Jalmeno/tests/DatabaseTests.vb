@@ -98,11 +98,11 @@ Public Class DatabaseTests
         End Using
     End Sub
 
-    ' Clicks a row of the results with the mouse, as the user picks a firm.
-    Friend Shared Sub ClickRow(ByVal form As Form_Search, ByVal row As Integer)
-        Dim cell As Rectangle = form.DataGridView_SearchResult.GetCellDisplayRectangle(1, row, False)
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0)
-        For Each handler As String In {"OnMouseDown", "OnMouseUp"}
+    ' Clicks a row of the results with the mouse, as the user picks a firm; column 0 is its check box.
+    Friend Shared Sub ClickRow(ByVal form As Form_Search, ByVal row As Integer, Optional ByVal column As Integer = 1)
+        Dim cell As Rectangle = form.DataGridView_SearchResult.GetCellDisplayRectangle(column, row, False)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        For Each handler As String In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
             GetType(DataGridView).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.DataGridView_SearchResult, {e})
         Next
     End Sub

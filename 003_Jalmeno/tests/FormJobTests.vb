@@ -41,6 +41,57 @@ Public Class FormJobTests
     End Sub
 
     <Fact>
+    Public Sub TheOnlyRootLeftByAWordGivesItsOwnDirectory()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            form.TextBox_OffersFilter.Text = "furniture"
+            AnswerDialog(Of Form_Classificator)(AddressOf form.Button_Filter.PerformClick,
+                Sub(dialog)
+                    ' Only the Yellow Pages root is left; ticking it takes every Yellow Pages entry.
+                    dialog.TreeView_Offers.Nodes.Cast(Of TreeNode)().Single().Checked = True
+                    dialog.Button_OK.PerformClick()
+                End Sub)
+            Assert.Equal("0", form.Label_OfferBDCount.Text)
+            Assert.Equal("13", form.Label_OfferYPCount.Text)
+            Assert.Equal(10, Found(form).Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClickingAFirmsCheckBoxTicksItAndAgainUnticksIt()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            form.TextBox_CompanyName.Text = "ar"
+            Found(form)
+            For Each ticked As Boolean In {True, False}
+                ' The click on the fourth firm's check box, then on another row, which ends the edit.
+                DatabaseTests.ClickRow(form, 3, 0)
+                DatabaseTests.ClickRow(form, 0)
+                Assert.Equal(ticked, Organisations(form)(3).Prop_Checked)
+                Assert.Equal(ticked, form.DataGridView_SearchResult.Rows(3).Cells(0).FormattedValue)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheStreetRenamingKeptAfterASortGoesToTheStreetBox()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            Dim chosen As String = Nothing, sortedFirst As String = Nothing
+            AnswerDialog(Of StreetRenamingForm)(
+                Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.Label_Street, {New LinkLabelLinkClickedEventArgs(form.Label_Street.Links(0))}),
+                Sub(dialog)
+                    Dim grid As DataGridView = dialog.DataGridView_Streets
+                    chosen = grid.Rows(0).Cells(1).Value.ToString()
+                    ' A click on the "New street name" header sorts it descending.
+                    GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellMouseEventArgs(1, -1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))})
+                    sortedFirst = grid.Rows(0).Cells(1).Value.ToString()
+                    dialog.Button_CloseForm.PerformClick()
+                End Sub)
+            Assert.Equal({"Mashtots avenue", "Vardanants street"}, {chosen, sortedFirst})
+            Assert.Equal(chosen, form.ComboBox_Street.Text)
+            Assert.Equal({1002, 1004, 1010, 1011, 1014, 1019, 1021}, Found(form).OrderBy(Function(id) id))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AroundTheClockDisablesTheHoursAndMidnightToMidnightTicksIt()
         Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
             form.CheckBox_AroundClock.Checked = True
@@ -102,15 +153,20 @@ Public Class FormJobTests
             Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & port)
             Try
                 Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
-                    Dim shown As String = Nothing, shownButtons As Integer
-                    AnswerDialog(Of Form)(AddressOf form.UpdateToolStripMenuItem.PerformClick,
-                        Sub(box)
-                            shown = box.Text
-                            shownButtons = box.Controls.OfType(Of Button)().Count()
-                            box.DialogResult = DialogResult.No
-                        End Sub)
-                    Assert.Equal(g_Translator.TranslateString(caption), shown)
-                    Assert.Equal(buttons, shownButtons)
+                    ' Every check in one session answers at once, not only the first two.
+                    For check As Integer = 1 To 3
+                        Dim shown As String = Nothing, shownButtons As Integer
+                        Dim watch As Stopwatch = Stopwatch.StartNew()
+                        AnswerDialog(Of Form)(AddressOf form.UpdateToolStripMenuItem.PerformClick,
+                            Sub(box)
+                                shown = box.Text
+                                shownButtons = box.Controls.OfType(Of Button)().Count()
+                                box.DialogResult = DialogResult.No
+                            End Sub)
+                        Assert.InRange(watch.Elapsed.TotalSeconds, 0, 20)
+                        Assert.Equal(g_Translator.TranslateString(caption), shown)
+                        Assert.Equal(buttons, shownButtons)
+                    Next
                 End Using
             Finally
                 Net.WebRequest.DefaultWebProxy = oldProxy

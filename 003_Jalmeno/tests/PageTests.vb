@@ -32,6 +32,7 @@ Public Class PageTests
                 Assert.Contains(part, page)
             Next
             Assert.DoesNotContain("Abovyan street", page)
+            Assert.Contains("href=""http://www.araratbakery.am""", page)
             Assert.Equal(Sections, ShownSections(page))
         End Using
     End Sub
@@ -54,12 +55,20 @@ Public Class PageTests
             Dim links = Function() String.Join(",", Regex.Matches(form.WebBrowser_General.DocumentText, "<a href=""(\d+)"">").Cast(Of Match)().Select(Function(m) m.Groups(1).Value))
             Dim advertisers As String = String.Join(",", Enumerable.Range(1001, 21))
             Assert.Equal(advertisers, links())
+            Assert.Empty(form.DataGridView_SearchResult.SelectedCells)
             form.TextBox_CompanyName.Text = "Bakery"
             Found(form)
             DatabaseTests.ClickRow(form, 0)
             Assert.Equal("", links())
             form.Button_Reset.PerformClick()
             Assert.Equal(advertisers, links())
+            Assert.Empty(form.DataGridView_SearchResult.SelectedCells)
+            ' A language switch while a firm is shown brings the banner back, with no row picked.
+            Found(form)
+            DatabaseTests.ClickRow(form, 0)
+            form.RussianToolStripMenuItem.PerformClick()
+            Assert.Equal(advertisers, links())
+            Assert.Empty(form.DataGridView_SearchResult.SelectedCells)
         End Using
     End Sub
 

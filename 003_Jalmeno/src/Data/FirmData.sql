@@ -470,11 +470,11 @@ INSERT INTO personal_url VALUES
 (4,1004,1,1,1),
 (5,1021,1,1,1);
 INSERT INTO url VALUES
-(1,'www.araratbakery.am',1),
-(2,'www.sevanfish.am',1),
-(3,'www.gyumriceramics.am',1),
-(4,'www.artsakhwine.com',1),
-(5,'www.noravank-soft.am',1);
+(1,'http://www.araratbakery.am',1),
+(2,'http://www.sevanfish.am',1),
+(3,'http://www.gyumriceramics.am',1),
+(4,'http://www.artsakhwine.com',1),
+(5,'http://www.noravank-soft.am',1);
 
 -- other_comm: type 6 social networks, 7 online ordering, 8 mobile apps
 INSERT INTO other_comm VALUES
