@@ -174,4 +174,28 @@ Public Class FormJobTests
             End Try
         End Using
     End Sub
+
+    <Fact>
+    Public Sub FindAndResetStandWholeBelowTheSearchCriteria()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            For Each button As Button In {form.Button_Find, form.Button_Reset}
+                Assert.True(form.GroupBox_Search.ClientRectangle.Contains(button.Bounds))
+                Assert.False(form.Panel_SearchCharacteristic.Bounds.IntersectsWith(button.Bounds))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EscapeInTheMarzListKeepsItsChoiceForTheTownList()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            form.ComboBox_Marz.SelectedIndex = 1
+            Dim chosen As Object = form.ComboBox_Marz.SelectedItem
+            ' Escape as the box receives it: a WM_CHAR message.
+            GetType(ComboBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.ComboBox_Marz, {Message.Create(form.ComboBox_Marz.Handle, &H102, New IntPtr(27), IntPtr.Zero)})
+            Assert.Same(chosen, form.ComboBox_Marz.SelectedItem)
+            ' Gegharkunik's first town holds Sevan Fish alone, as found without the Escape.
+            form.ComboBox_Town.SelectedIndex = 1
+            Assert.Equal({1002}, Found(form))
+        End Using
+    End Sub
 End Class

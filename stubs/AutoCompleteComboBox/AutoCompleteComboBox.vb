@@ -25,6 +25,10 @@ Namespace WinForms.AutoComplete.Controls
                 If m_Typed.Length > 0 Then m_Typed = m_Typed.Substring(0, m_Typed.Length - 1)
             ElseIf Not Char.IsControl(e.KeyChar) Then
                 m_Typed &= e.KeyChar
+            ElseIf e.KeyChar = ChrW(Keys.Escape) Then
+                ' Escape keeps the choice, as it does in the control this stands in for.
+                e.Handled = True
+                Return
             Else
                 Return
             End If
