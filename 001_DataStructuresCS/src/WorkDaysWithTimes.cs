@@ -137,7 +137,8 @@ namespace DataStructuresCS
             };
 
             bool Is24h = false;
-            if (StartTime != DateTime.MinValue.AddSeconds(1) && EndTime != DateTime.MinValue.AddSeconds(1))
+            bool hasTimes = StartTime != DateTime.MinValue.AddSeconds(1) && EndTime != DateTime.MinValue.AddSeconds(1);
+            if (hasTimes)
             {
                 if (StartTime.Minute == 0 && StartTime.Hour == 0 && EndTime.Minute == 0 && EndTime.Hour == 0)
                 {
@@ -161,10 +162,11 @@ namespace DataStructuresCS
 
 
             // With a time range, the entry before the time cell is the last day, and it gets the
-            // closing cell tag. With around-the-clock text, that text is last and gets the tag
-            // itself.
-            string a = Is24h ? li[li.Count - 1] : li[li.Count - 2];
-            if (Is24h) li[li.Count - 1] = " &nbsp; &nbsp; &nbsp;" + a + "</td>"; else li[li.Count - 2] = a + " &nbsp; &nbsp; &nbsp;</td>";
+            // closing cell tag. Without times, the last day is last. With around-the-clock text,
+            // that text is last and gets the tag itself.
+            int lastDay = hasTimes && !Is24h ? li.Count - 2 : li.Count - 1;
+            string a = li[lastDay];
+            if (Is24h) li[lastDay] = " &nbsp; &nbsp; &nbsp;" + a + "</td>"; else li[lastDay] = a + " &nbsp; &nbsp; &nbsp;</td>";
 
             if (BeginBreak != DateTime.MinValue.AddSeconds(1) && EndBreak != DateTime.MinValue.AddSeconds(1) && BeginBreak != NullDate && EndBreak != NullDate)
             {

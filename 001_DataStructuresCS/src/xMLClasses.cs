@@ -916,10 +916,13 @@ namespace DataStructuresCS
                             }
                     }
 
-                    // A comma followed only by spaces, tags, bullets or ^ is marked. For example,
-                    // in "a, •b" the comma goes.
+                    // A comma followed only by spaces, tags, bullets or ^ is marked, once however
+                    // many follow. For example, in "a, •b" and in "a, ••b" the comma goes.
                     if ((ch == '•' || ch == '^') && firstComma)
+                    {
                         indx.Add(firstcommaIndex);
+                        firstComma = false;
+                    }
 
                 }
             }

@@ -25,6 +25,10 @@ namespace DataStructuresCS.Tests
 			WorkDaysWithTimes.Lang = ENG;
 			Assert.Equal("<tr><td> Mon Tue Wed Thu Fri Sat(Semi-working) &nbsp; &nbsp; &nbsp;</td> <td>09:00-18:00</td></tr>",
 				WorkDaysWithTimes.ToStringStatic(Week(At(9, 0), At(18, 0), noBreak, noBreak)));
+			// Without times the last day closes the cell, here a working Sunday.
+			var week = Week(Unset, Unset, Unset, Unset);
+			week.Sun = true;
+			Assert.Equal("<tr><td> Mon Tue Wed Thu Fri Sat(Semi-working) Sun &nbsp; &nbsp; &nbsp;</td>", WorkDaysWithTimes.ToStringStatic(week));
 		}
 
 		[Theory]

@@ -99,7 +99,7 @@ Public Class Form_Classificator
                     For i As Integer = 0 To m_SeeToo2BD(doublekey).Count - 1
                         Dim additionalkey As DoubleKey(Of Integer) = m_SeeToo2BD(doublekey)(i)
                         If m_OfferBD.ContainsKey(additionalkey.Prop_Value1) AndAlso m_OfferBD(additionalkey.Prop_Value1).Prop_Sub2.ContainsKey(additionalkey.Prop_Value2) Then
-                            If Not i = 0 Then
+                            If wasAdded Then
                                 strSeeToo.Append(", ")
                             End If
                             strSeeToo.Append(m_OfferBD(additionalkey.Prop_Value1).Prop_Sub2(additionalkey.Prop_Value2).Prop_Text(m_CurrentLanguage))
@@ -158,7 +158,7 @@ Public Class Form_Classificator
                         For i As Integer = 0 To m_SeeToo3BD(tripleKey).Count - 1
                             Dim additionalkey As TripleKey(Of Integer) = m_SeeToo3BD(tripleKey)(i)
                             If m_OfferBD.ContainsKey(additionalkey.Prop_Value1) AndAlso m_OfferBD(additionalkey.Prop_Value1).Prop_Sub2.ContainsKey(additionalkey.Prop_Value2) AndAlso m_OfferBD(additionalkey.Prop_Value1).Prop_Sub2(additionalkey.Prop_Value2).Prop_Sub3.ContainsKey(additionalkey.Prop_Value3) Then
-                                If Not i = 0 Then
+                                If wasAdded Then
                                     strSeeToo.Append(", ")
                                 End If
                                 strSeeToo.Append(m_OfferBD(additionalkey.Prop_Value1).Prop_Sub2(additionalkey.Prop_Value2).Prop_Sub3(additionalkey.Prop_Value3).Prop_Text(m_CurrentLanguage).Replace(" => ", Ch.g_Translator.TranslateString("- see", m_CurrentLanguage)))
@@ -222,7 +222,7 @@ Public Class Form_Classificator
                     For i As Integer = 0 To m_SeeToo2YP(doublekey).Count - 1
                         Dim additionalkey As DoubleKey(Of Integer) = m_SeeToo2YP(doublekey)(i)
                         If m_OfferYP.ContainsKey(additionalkey.Prop_Value1) AndAlso m_OfferYP(additionalkey.Prop_Value1).Prop_Sub2.ContainsKey(additionalkey.Prop_Value2) Then
-                            If Not i = 0 Then
+                            If wasAdded Then
                                 strSeeToo.Append(", ")
                             End If
                             strSeeToo.Append(m_OfferYP(additionalkey.Prop_Value1).Prop_Sub2(additionalkey.Prop_Value2).Prop_Text(m_CurrentLanguage))
@@ -262,7 +262,13 @@ Public Class Form_Classificator
                             End If
                             sltSub3.Add(rt2, subclassif3)
                         Else
-                            sltSub3.Add(New RatingText(subclassif3.Prop_Ordering(m_CurrentLanguage), subclassif3.Prop_Text(m_CurrentLanguage)), subclassif3)
+                            ' Texts equal but for case or swept characters compare equal, so the
+                            ' count is appended here too.
+                            Dim rt As New RatingText(subclassif3.Prop_Ordering(m_CurrentLanguage), subclassif3.Prop_Text(m_CurrentLanguage))
+                            If sltSub3.ContainsKey(rt) Then
+                                rt.m_Text &= sltSub3.Count
+                            End If
+                            sltSub3.Add(rt, subclassif3)
                         End If
                         dict.Add(subclassif3.Prop_Text(m_CurrentLanguage), True)
                     End If
@@ -280,7 +286,7 @@ Public Class Form_Classificator
                         For i As Integer = 0 To m_SeeToo3YP(tripleKey).Count - 1
                             Dim additionalkey As TripleKey(Of Integer) = m_SeeToo3YP(tripleKey)(i)
                             If m_OfferYP.ContainsKey(additionalkey.Prop_Value1) AndAlso m_OfferYP(additionalkey.Prop_Value1).Prop_Sub2.ContainsKey(additionalkey.Prop_Value2) AndAlso m_OfferYP(additionalkey.Prop_Value1).Prop_Sub2(additionalkey.Prop_Value2).Prop_Sub3.ContainsKey(additionalkey.Prop_Value3) Then
-                                If Not i = 0 Then
+                                If wasAdded Then
                                     strSeeToo.Append(", ")
                                 End If
                                 strSeeToo.Append(m_OfferYP(additionalkey.Prop_Value1).Prop_Sub2(additionalkey.Prop_Value2).Prop_Sub3(additionalkey.Prop_Value3).Prop_Text(m_CurrentLanguage).Replace(" => ", Ch.g_Translator.TranslateString("- see", m_CurrentLanguage)))
@@ -324,7 +330,7 @@ Public Class Form_Classificator
             End If
         End If
         ' When neither directory has anything to show, a placeholder node stands in for the tree,
-        ' and checking, OK and Clear are turned off.
+        ' and checking, OK and Clear are turned off; a later fill with data turns them on again.
         If treeRootBD.Nodes.Count = 0 AndAlso treeRootYP.Nodes.Count = 0 Then
             TreeView_Offers.Nodes.Add(New TreeNode(Ch.g_Translator.TranslateString("<no data>")))
             TreeView_Offers.Enabled = False
@@ -333,6 +339,8 @@ Public Class Form_Classificator
             Button_Clear.Enabled = False
         Else
             TreeView_Offers.CheckBoxes = True
+            Button_OK.Enabled = True
+            Button_Clear.Enabled = True
         End If
     End Sub
 

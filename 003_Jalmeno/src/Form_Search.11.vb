@@ -379,8 +379,9 @@ Partial Public Class Form_Search
         If Me.ComboBox_LegalForm.SelectedIndex > 0 Then
             this_region_searching = False
             sw_SQL_FROM.Insert(0, "(")
-            sw_SQL_FROM.Append(" LEFT JOIN legal_form ON firm_main.legal_form_id = legal_form.id) ")
-            sw_SQL_Condition.AppendLine(" AND " & "legal_form.id = ").Append(CType(Me.ComboBox_LegalForm.SelectedItem, ID_Name).Prop_ID)
+            ' Aliased, because a name search has joined legal_form already.
+            sw_SQL_FROM.Append(" LEFT JOIN legal_form AS chosen_legal_form ON firm_main.legal_form_id = chosen_legal_form.id) ")
+            sw_SQL_Condition.AppendLine(" AND " & "chosen_legal_form.id = ").Append(CType(Me.ComboBox_LegalForm.SelectedItem, ID_Name).Prop_ID)
         End If
 
         If Me.ComboBox_MembersCount.SelectedIndex > 0 Then

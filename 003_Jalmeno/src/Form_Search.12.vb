@@ -149,11 +149,14 @@ Partial Public Class Form_Search
             m_SearchParams.AddRange(TextBox_CompanyName.Text.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries))
 
             ' Rebinding the results would raise SelectionChanged and load details for rows
-            ' mid-refresh, so the handler is off until SearchFirms is done.
+            ' mid-refresh, so the handler is off until SearchFirms is done, or has failed.
             RemoveHandler DataGridView_SearchResult.SelectionChanged, AddressOf DataGridView_SearchResult_SelectionChanged
-            SearchFirms()
-            m_ShowOrganizationInformation = False
-            AddHandler DataGridView_SearchResult.SelectionChanged, AddressOf DataGridView_SearchResult_SelectionChanged
+            Try
+                SearchFirms()
+                m_ShowOrganizationInformation = False
+            Finally
+                AddHandler DataGridView_SearchResult.SelectionChanged, AddressOf DataGridView_SearchResult_SelectionChanged
+            End Try
             ' The check-all box is cleared without running its handler, so the new results keep
             ' their own check flags.
             RemoveHandler CheckBox_CheckAll.CheckedChanged, AddressOf CheckBox_CheckAll_CheckedChanged

@@ -151,6 +151,7 @@ Partial Class Form_Search
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             Close()
+            Return
         End Try
 
         GetStaticInfo()
@@ -342,7 +343,8 @@ Partial Class Form_Search
             strCtlr.AppendLine("<td style =""text-align:center; vertical-align:middle; padding-bottom:0px; padding-left:10px; width:130px; height:90px;"">")
 
             If File.Exists(Path.GetTempPath.TrimEnd(CChar("\")) & "\" & m_AdRegnos(i) & ".png") Then
-                Dim img As Image = Image.FromFile(Path.GetTempPath.TrimEnd(CChar("\")) & "\" & m_AdRegnos(i) & ".png")
+                Using img As Image = Image.FromFile(Path.GetTempPath.TrimEnd(CChar("\")) & "\" & m_AdRegnos(i) & ".png")
+                End Using
             End If
 
             ' The random ck value makes each banner URL differ between renders, so the browser
@@ -356,10 +358,9 @@ Partial Class Form_Search
         strCtlr.AppendLine("</table></td></tr></table>")
         strCtlr.AppendLine("</body></html>")
 
-        ' Clearing DocumentText first gives a fresh document, so the Write below does not append
-        ' to the banners from an earlier render.
-        WebBrowser_General.DocumentText = ""
-        WebBrowser_General.Document.Write(strCtlr.ToString)
+        ' The page is set whole as DocumentText, so it replaces the banners from an earlier render
+        ' and needs no loaded Document.
+        WebBrowser_General.DocumentText = strCtlr.ToString
 
         WebBrowser_General.Refresh()
 

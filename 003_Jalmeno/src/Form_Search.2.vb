@@ -33,7 +33,12 @@ Partial Public Class Form_Search
             MessageBox.Show(ex.Message)
             Return
         End Try
-        logoDoc.Load(logoXMLPath)
+        Try
+            logoDoc.Load(logoXMLPath)
+        Catch
+            logoImgStream.Close()
+            Throw
+        End Try
         Dim logNodes As Xml.XmlNodeList = logoDoc.GetElementsByTagName("Logo")
         Dim dictLogoId_RegNo As New Dictionary(Of Integer, Integer)
         ' Images are read back to back in the order of the Logo nodes, so each node's third child
@@ -213,7 +218,7 @@ Partial Public Class Form_Search
         If show_mode <> En_ShowInfoMode.SHOW_PRINT Then
             If GenerateFirmImage(org.Prop_RegNo) Then
                 ' The photo path is the same fixed temp file for every company.
-                header.AppendFormat("<tr><td colspan=""2""><img src=""{0}"" alt='{1}'/></td></tr>", IO.Path.Combine(IO.Path.GetTempPath(), PhotoPath), org.Prop_Name)
+                header.AppendFormat("<tr><td colspan=""2""><img src=""{0}"" alt='{1}'/></td></tr>", IO.Path.Combine(IO.Path.GetTempPath(), PhotoPath), Net.WebUtility.HtmlEncode(org.Prop_Name))
             End If
         End If
         header.Append("</table>")

@@ -126,7 +126,7 @@ Partial Public Class Form_Search
 
             line &= String.Format("{0})", org.Prop_Trade_Name(t_key).Prop_Country.Prop_Text(Me.m_OrgInfoDisplayingLan))
 
-            If org.Prop_Trade_Type(t_key).Prop_Text(m_CurrentDisplayLang) <> "" Then
+            If org.Prop_Trade_Type(t_key).Prop_Text(Me.m_OrgInfoDisplayingLan) <> "" Then
                 line &= ", " & org.Prop_Trade_Type(t_key).Prop_Text(Me.m_OrgInfoDisplayingLan)
             End If
 

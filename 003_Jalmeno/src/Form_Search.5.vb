@@ -60,6 +60,11 @@ Partial Public Class Form_Search
         sbSql.AppendFormat("SELECT {0}_see_too2.offer_{0}_sub2_id, {0}_see_too2.offer_{0}_sub2_id_to, offer_{0}_sub1.id FROM ({0}_see_too2 LEFT JOIN offer_{0}_sub2 ON {0}_see_too2.offer_{0}_sub2_id_to = offer_{0}_sub2.id) LEFT JOIN offer_{0}_sub1 ON offer_{0}_sub2.offer_{0}_sub1_id = offer_{0}_sub1.id;", offerType)
         dt = ExecuteQuery(sbSql.ToString)
         For Each row As DataRow In dt.Rows
+            ' Targets whose sub2 found no sub1 through the joins have no full key and are dropped.
+            If row.IsNull(2) Then
+                Continue For
+            End If
+
             If see_too_dict.ContainsKey(CType(row(0), Integer)) Then
                 If Not bd_see_too2.ContainsKey(see_too_dict.Item(CType(row(0), Integer))) Then
                     bd_see_too2.Add(see_too_dict.Item(CType(row(0), Integer)), New List(Of DoubleKey(Of Integer)))

@@ -58,7 +58,9 @@ Public Class Form_Splash
                 ' Armenian text is drawn half a point smaller than the others. Hover text is also
                 ' half a point smaller than in the normal state.
                 Dim tmp As Single = IIf(sender Is PictureBox_AM, 10, 10.5)
-                g.DrawString(CType(sender, Control).Tag.ToString, New Font("Arian AMU", tmp, FontStyle.Bold), FontColor, rec, str)
+                Using uFont As New Font("Arian AMU", tmp, FontStyle.Bold)
+                    g.DrawString(CType(sender, Control).Tag.ToString, uFont, FontColor, rec, str)
+                End Using
             End Using
         Catch ex As Exception
 
@@ -76,7 +78,9 @@ Public Class Form_Splash
                 str.LineAlignment = StringAlignment.Center
                 rec.Height -= 5
                 Dim tmp As Single = IIf(sender Is PictureBox_AM, 10.5, 11)
-                g.DrawString(CType(sender, Control).Tag.ToString, New Font("Arian AMU", tmp, FontStyle.Bold), FontColor, rec, str)
+                Using uFont As New Font("Arian AMU", tmp, FontStyle.Bold)
+                    g.DrawString(CType(sender, Control).Tag.ToString, uFont, FontColor, rec, str)
+                End Using
             End Using
         Catch ex As Exception
 

@@ -12,7 +12,7 @@ Module MUI
     End Function
 
     <DllImport("user32.dll", EntryPoint:="GetKeyboardLayoutList")> _
-    Public Function GetKeyboardLayoutList(ByVal nBuff As Long, ByVal lpList As Long) As Long
+    Public Function GetKeyboardLayoutList(ByVal nBuff As Integer, <Out()> ByVal lpList() As IntPtr) As Integer
     End Function
 End Module
 

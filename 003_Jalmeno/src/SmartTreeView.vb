@@ -107,6 +107,9 @@ Public Class SmartTreeView
                         Else
                             e.Graphics.DrawString(e.Node.Text, uFont, New Drawing.Pen(Me.ForeColor).Brush, e.Node.Bounds.X, e.Node.Bounds.Y)
                         End If
+                        If uFont IsNot Me.Font Then
+                            uFont.Dispose()
+                        End If
                         Return
                     End If
 
@@ -135,7 +138,7 @@ Public Class SmartTreeView
                         For Each term As String In _SerchStringArray
                             Dim inx As Integer = seeItem.ToLower().IndexOf(term.ToLower())
                             ' cat timp gasesc cuvantul caut
-                            While inx >= 0 AndAlso inx + 1 < seeItem.Length
+                            While inx >= 0 AndAlso inx < seeItem.Length
                                 ' An empty term would match at every position. Stepping one
                                 ' character keeps the loop finite and adds no zero-length range.
                                 If term.Length = 0 Then
@@ -158,6 +161,8 @@ Public Class SmartTreeView
                                     rgSearch.RemoveAt(j)
                                 Else
                                     rgSearch(j) = New CharacterRange(rgSearch(i).First + rgSearch(i).Length, rgSearch(j).First + rgSearch(j).Length - rgSearch(i).First - rgSearch(i).Length)
+                                    ' Later ranges may start inside word i too, so they are trimmed as well.
+                                    j += 1
                                 End If
                             End While
                         Next
@@ -303,7 +308,7 @@ Public Class SmartTreeView
                         ' the marker. Those pieces are drawn in plain colour, without search
                         ' highlighting.
                         counterStart = seeParts(0).Length + seeAlso.Length
-                        seeArray = seeParts(1).Split(New String() {see}, StringSplitOptions.RemoveEmptyEntries)
+                        seeArray = e.Node.Text.Substring(counterStart).Split(New String() {see}, StringSplitOptions.RemoveEmptyEntries)
 
                         For k As Integer = 0 To seeArray.Length - 1
                             Dim seeItem As String = seeArray(k)
@@ -380,10 +385,10 @@ Public Class SmartTreeView
 
         End Try
 
-        ' For the scroll messages WParam is SB_ENDSCROLL once scrolling finishes. The whole
-        ' control is then invalidated so the owner-drawn pieces are drawn again at their new
-        ' places.
-        If i = SB_ENDSCROLL Then
+        ' For the scroll messages WParam is SB_ENDSCROLL once scrolling finishes; a wheel message
+        ' scrolls at once. The whole control is then invalidated so the owner-drawn pieces are
+        ' drawn again at their new places.
+        If i = SB_ENDSCROLL OrElse m.Msg = WM_MOUSEWHEEL Then
             Select Case m.Msg
                 Case WM_HSCROLL
                     Me.Invalidate()

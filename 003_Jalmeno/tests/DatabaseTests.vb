@@ -56,6 +56,7 @@ Public Class DatabaseTests
     <InlineData("TextBox_CompanyName", "ձուկ", "1002")>
     <InlineData("TextBox_CompanyName", "керамика", "1003")>
     <InlineData("TextBox_CompanyName", "Ararat wine", "")>
+    <InlineData("TextBox_CompanyName|ComboBox_LegalForm", "bakery|2", "1001")>
     <InlineData("TextBox_Phone", "201301", "1001")>
     <InlineData("TextBox_Phone", "+374 (10) 201301", "1001")>
     <InlineData("TextBox_CompanyExecutiveName", "Gevorg", "1013")>

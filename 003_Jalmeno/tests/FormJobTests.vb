@@ -20,12 +20,16 @@ Public Class FormJobTests
 
     <Fact>
     Public Sub OffersChosenInTheClassifierNarrowTheSearchAndItsTreeShowsSeeToo()
-        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+        ' A see-too row whose target is gone, and a Yellow Pages entry that differs from another
+        ' with the same rating only by case.
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG, "INSERT INTO bd_see_too2 VALUES (21, 999); INSERT INTO offer_YP_sub3 VALUES (408, 'ԼԱՎԱՇ', 'ЛАВАШ', 'LAVASH', '001', '001', '001', 41);")
             Dim tourismText As String = Nothing
+            Dim breadTexts As String() = Nothing
             AnswerDialog(Of Form_Classificator)(AddressOf form.Button_Filter.PerformClick,
                 Sub(dialog)
                     Dim bd As TreeNode = dialog.TreeView_Offers.Nodes(0)
                     Dim yp As TreeNode = dialog.TreeView_Offers.Nodes(1)
+                    breadTexts = yp.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Single(Function(n) CType(n.Tag, DataStructuresCS.ClassifierSub2).Prop_BufferID = 41).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray()
                     bd.Checked = False
                     yp.Checked = False
                     Dim sub2 = bd.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).ToList()
@@ -36,6 +40,7 @@ Public Class FormJobTests
                 End Sub)
             Assert.Contains(g_Translator.TranslateString(" see too "), tourismText)
             Assert.Contains("Transport", tourismText)
+            Assert.Equal({"Lavash (1)", "LAVASH (0)", "Cakes (1)"}, breadTexts)
             Assert.Equal({1002}, Found(form))
         End Using
     End Sub
@@ -53,6 +58,21 @@ Public Class FormJobTests
             Assert.Equal("0", form.Label_OfferBDCount.Text)
             Assert.Equal("13", form.Label_OfferYPCount.Text)
             Assert.Equal(10, Found(form).Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheClassifierFilledAgainWithDataAfterNoDataCanBeConfirmed()
+        Using form As Form_Search = StartSearchForm(En_InterfaceLanguages.ENG)
+            Dim enabled As Boolean() = Nothing
+            AnswerDialog(Of Form_Classificator)(AddressOf form.Button_Filter.PerformClick,
+                Sub(dialog)
+                    dialog.FillTree({"nothing-like-this"})
+                    dialog.FillTree({"furniture"})
+                    enabled = {dialog.TreeView_Offers.CheckBoxes, dialog.Button_OK.Enabled, dialog.Button_Clear.Enabled}
+                    dialog.Close()
+                End Sub)
+            Assert.Equal({True, True, True}, enabled)
         End Using
     End Sub
 

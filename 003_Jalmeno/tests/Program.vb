@@ -3,12 +3,15 @@ Imports SmartTranslateForm
 Public Module Program
     ''' <summary>
     ''' Starts the search form as the splash does: the translator loaded, LoadInfo, the language
-    ''' chosen, then Show.
+    ''' chosen, then Show. The sql given is run on the program's copy of the database first.
     ''' </summary>
-    Public Function StartSearchForm(ByVal lang As En_InterfaceLanguages) As Form_Search
+    Public Function StartSearchForm(ByVal lang As En_InterfaceLanguages, Optional ByVal sql As String = Nothing) As Form_Search
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         ' The program opens the database beside its executable, which in a test run is the test host.
         IO.File.Copy("FirmData.JalmenoDB", IO.Path.Combine(Application.StartupPath, "FirmData.JalmenoDB"), True)
+        If sql IsNot Nothing Then
+            Process.Start("sqlite3", String.Format("""{0}"" ""{1}""", IO.Path.Combine(Application.StartupPath, "FirmData.JalmenoDB"), sql)).WaitForExit()
+        End If
         Ch.g_Translator.Load()
         Dim form As New Form_Search()
         form.LoadInfo()
@@ -35,15 +38,22 @@ Public Module Program
         End Using
     End Sub
 
-    ''' <summary>
-    ''' Presses Find and returns the registration numbers in the result grid, in its order.
-    ''' </summary>
     Public Function Organisations(ByVal form As Form_Search) As List(Of DataStructuresCS.Organization)
         Return CType(GetType(Form_Search).GetField("m_Organisations", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), List(Of DataStructuresCS.Organization))
     End Function
 
+    ''' <summary>
+    ''' Presses Find and returns the registration numbers in the result grid, in its order. A message
+    ''' box, which a failed search shows, is closed and fails the test.
+    ''' </summary>
     Public Function Found(ByVal form As Form_Search) As Integer()
-        form.Button_Find.PerformClick()
+        Dim failed As Boolean = False
+        AnswerDialog(Of Form)(AddressOf form.Button_Find.PerformClick,
+            Sub(box)
+                failed = True
+                box.Close()
+            End Sub)
+        Assert.False(failed)
         Return form.DataGridView_SearchResult.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r.DataBoundItem, DataStructuresCS.Organization).Prop_RegNo).ToArray()
     End Function
 End Module

@@ -13,4 +13,18 @@ Public Class StartTests
             Assert.Equal(24, form.DataGridView_SearchResult.Rows.Count)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AMissingDatabaseIsReportedOnceAndNothingMoreIsLoaded()
+        IO.File.Delete(IO.Path.Combine(Application.StartupPath, "FirmData.JalmenoDB"))
+        Dim shown As Integer = 0
+        Using form As New Form_Search()
+            AnswerDialog(Of Form)(AddressOf form.LoadInfo,
+                Sub(box)
+                    shown += 1
+                    box.Close()
+                End Sub)
+        End Using
+        Assert.Equal(1, shown)
+    End Sub
 End Class
