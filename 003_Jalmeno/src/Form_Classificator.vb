@@ -252,24 +252,19 @@ Public Class Form_Classificator
                         ' Under the level-1 entry with ID 5, every level-3 rating is "0", so those
                         ' entries sort by text alone. Under all other level-1 entries,
                         ' Prop_Ordering sorts first and text only breaks ties.
+                        Dim rt2 As RatingText
                         If subclassif1.Prop_BufferID = 5 Then
-                            Dim rt2 As New RatingText("0", subclassif3.Prop_Text(m_CurrentLanguage))
-                            If sltSub3.ContainsKey(rt2) Then
-                                ' RatingText keys that compare equal would make Add throw, so the
-                                ' current count is appended to the text. A second "Bread" arriving
-                                ' when three entries are present becomes "Bread3".
-                                rt2.m_Text &= sltSub3.Count
-                            End If
-                            sltSub3.Add(rt2, subclassif3)
+                            rt2 = New RatingText("0", subclassif3.Prop_Text(m_CurrentLanguage))
                         Else
-                            ' Texts equal but for case or swept characters compare equal, so the
-                            ' count is appended here too.
-                            Dim rt As New RatingText(subclassif3.Prop_Ordering(m_CurrentLanguage), subclassif3.Prop_Text(m_CurrentLanguage))
-                            If sltSub3.ContainsKey(rt) Then
-                                rt.m_Text &= sltSub3.Count
-                            End If
-                            sltSub3.Add(rt, subclassif3)
+                            rt2 = New RatingText(subclassif3.Prop_Ordering(m_CurrentLanguage), subclassif3.Prop_Text(m_CurrentLanguage))
                         End If
+                        If sltSub3.ContainsKey(rt2) Then
+                            ' RatingText keys that compare equal, such as texts equal but for case,
+                            ' would make Add throw, so the current count is appended to the text. A
+                            ' second "Bread" arriving when three entries are present becomes "Bread3".
+                            rt2.m_Text &= sltSub3.Count
+                        End If
+                        sltSub3.Add(rt2, subclassif3)
                         dict.Add(subclassif3.Prop_Text(m_CurrentLanguage), True)
                     End If
                 Next

@@ -1,16 +1,18 @@
 Imports SmartTranslateForm
 
 Public Module Program
+    ' The program opens the database beside its executable, which in a test run is the test host.
+    Public ReadOnly ProgramDatabase As String = IO.Path.Combine(Application.StartupPath, "FirmData.JalmenoDB")
+
     ''' <summary>
     ''' Starts the search form as the splash does: the translator loaded, LoadInfo, the language
     ''' chosen, then Show. The sql given is run on the program's copy of the database first.
     ''' </summary>
     Public Function StartSearchForm(ByVal lang As En_InterfaceLanguages, Optional ByVal sql As String = Nothing) As Form_Search
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        ' The program opens the database beside its executable, which in a test run is the test host.
-        IO.File.Copy("FirmData.JalmenoDB", IO.Path.Combine(Application.StartupPath, "FirmData.JalmenoDB"), True)
+        IO.File.Copy("FirmData.JalmenoDB", ProgramDatabase, True)
         If sql IsNot Nothing Then
-            Process.Start("sqlite3", String.Format("""{0}"" ""{1}""", IO.Path.Combine(Application.StartupPath, "FirmData.JalmenoDB"), sql)).WaitForExit()
+            Process.Start("sqlite3", String.Format("""{0}"" ""{1}""", ProgramDatabase, sql)).WaitForExit()
         End If
         Ch.g_Translator.Load()
         Dim form As New Form_Search()

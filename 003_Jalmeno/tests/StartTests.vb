@@ -16,7 +16,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub AMissingDatabaseIsReportedOnceAndNothingMoreIsLoaded()
-        IO.File.Delete(IO.Path.Combine(Application.StartupPath, "FirmData.JalmenoDB"))
+        IO.File.Delete(ProgramDatabase)
         Dim shown As Integer = 0
         Using form As New Form_Search()
             AnswerDialog(Of Form)(AddressOf form.LoadInfo,
