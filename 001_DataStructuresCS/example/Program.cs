@@ -25,7 +25,7 @@ public static class Program
 		};
 		var office = new Personal { Prop_Job = Text(2, "Office"), Prop_BeginWork = new DateTime(1899, 12, 30, 9, 0, 0), Prop_EndWork = new DateTime(1899, 12, 30, 18, 0, 0) };
 		office.Prop_Phones.Add(new Phone { Prop_Type = Text(1, "(tel)"), Prop_CountryCode = "374", Prop_CityCode = "10", Prop_Number = "201301" });
-		address.Prop_PresonalPhone.Add(1, office);
+		address.Prop_PersonalPhone.Add(1, office);
 
 		Console.WriteLine(address.ToString(En_InterfaceLanguages.ENG,
 			"<DIV>[adr_nm ] [country, ][zip, ][marz, ][town, ][d_ist_rict, ][street, ][h_o_u_s_e, ][flat ][ (notes) ] p_h_o_n_e</DIV>",

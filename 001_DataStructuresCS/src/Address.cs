@@ -52,13 +52,13 @@ namespace DataStructuresCS
  
 		public string Prop_ZIPCode { get; set; }
  
-		public Dictionary<int, Personal> Prop_PresonalPhone { get; private set; }
+		public Dictionary<int, Personal> Prop_PersonalPhone { get; private set; }
  
-		public Dictionary<int, Personal> Prop_PresonalFax { get; private set; }
+		public Dictionary<int, Personal> Prop_PersonalFax { get; private set; }
  
-		public Dictionary<int, Personal> Prop_PresonalEMail { get; private set; }
+		public Dictionary<int, Personal> Prop_PersonalEMail { get; private set; }
  
-		public Dictionary<int, Personal> Prop_PresonalURL { get; private set; }
+		public Dictionary<int, Personal> Prop_PersonalURL { get; private set; }
 
 		public List<WorkDaysWithTimes> WorkDaysWithTimes { get; set; }
 
@@ -86,10 +86,10 @@ namespace DataStructuresCS
 		public Address()
 		{
 			Prop_Ordering = new Dictionary<En_InterfaceLanguages, int>();
-			Prop_PresonalPhone = new Dictionary<int, Personal>();
-			Prop_PresonalFax = new Dictionary<int, Personal>();
-			Prop_PresonalEMail = new Dictionary<int, Personal>();
-			Prop_PresonalURL = new Dictionary<int, Personal>();
+			Prop_PersonalPhone = new Dictionary<int, Personal>();
+			Prop_PersonalFax = new Dictionary<int, Personal>();
+			Prop_PersonalEMail = new Dictionary<int, Personal>();
+			Prop_PersonalURL = new Dictionary<int, Personal>();
 			PersonalSocial = new Dictionary<int, Personal>();
 			PersonalOnline = new Dictionary<int, Personal>();
 			PersonalMobileApps = new Dictionary<int, Personal>();
@@ -112,13 +112,13 @@ namespace DataStructuresCS
 			switch(type)
 			{
 				case En_ManagerDesc.Phone:
-					return Prop_PresonalPhone;
+					return Prop_PersonalPhone;
 				case En_ManagerDesc.Fax:
-					return Prop_PresonalFax;
+					return Prop_PersonalFax;
 				case En_ManagerDesc.EMail:
-					return Prop_PresonalEMail;
+					return Prop_PersonalEMail;
 				case En_ManagerDesc.URL:
-					return Prop_PresonalURL;
+					return Prop_PersonalURL;
 				case En_ManagerDesc.SocialNetworks:
 					return PersonalSocial;
 				case En_ManagerDesc.OnlineOrdering:
@@ -148,28 +148,28 @@ namespace DataStructuresCS
 			Prop_Marz.Prop_ReferenceCount -= 1;
 			Prop_Country.Prop_ReferenceCount -= 1;
 
-			foreach(var pers in Prop_PresonalPhone.Values)
+			foreach(var pers in Prop_PersonalPhone.Values)
 			{
 				pers.RemoveReferences();
 			}
 
-			foreach(var pers in Prop_PresonalFax.Values)
+			foreach(var pers in Prop_PersonalFax.Values)
 			{
 				pers.RemoveReferences();
 			}
-			foreach(var pers in Prop_PresonalEMail.Values)
+			foreach(var pers in Prop_PersonalEMail.Values)
 			{
 				pers.RemoveReferences();
 			}
-			foreach(var pers in Prop_PresonalURL.Values)
+			foreach(var pers in Prop_PersonalURL.Values)
 			{
 				pers.RemoveReferences();
 			}
 
-			Prop_PresonalPhone.Clear();
-			Prop_PresonalFax.Clear();
-			Prop_PresonalEMail.Clear();
-			Prop_PresonalURL.Clear();
+			Prop_PersonalPhone.Clear();
+			Prop_PersonalFax.Clear();
+			Prop_PersonalEMail.Clear();
+			Prop_PersonalURL.Clear();
 		}
 
 		/// <summary>
@@ -213,8 +213,8 @@ namespace DataStructuresCS
 
 			// Strips the literal "| , " from the separator list before the separator cleanup, so
 			// that sequence is kept in the address output.
-			var reg = separators.Replace("| , ", string.Empty);
-			return Utilities.RemoveSeparators(str.ToString(), reg);
+			var addressSeparators = separators.Replace("| , ", string.Empty);
+			return Utilities.RemoveSeparators(str.ToString(), addressSeparators);
 		}
 
 		/// <summary>
@@ -224,7 +224,7 @@ namespace DataStructuresCS
 		public string ToStringFax(En_InterfaceLanguages ilang, string tmpl, string separators)
 		{
 			var str = new StringBuilder();
-			foreach(var pers in Prop_PresonalFax.Values)
+			foreach(var pers in Prop_PersonalFax.Values)
 			{
 				var subHeader = new StringBuilder(tmpl);
 				subHeader.Replace("owner", pers.Prop_Job.Prop_Text[ilang]);
@@ -281,7 +281,7 @@ namespace DataStructuresCS
 				{
 					if(p.Prop_Number.Trim().Length > 0)
 					{
-						var tt = string.IsNullOrEmpty(pers.Prop_Job.Prop_Text[ilang]) ? p.Prop_Number : pers.Prop_Job.Prop_Text[ilang];
+						var linkText = string.IsNullOrEmpty(pers.Prop_Job.Prop_Text[ilang]) ? p.Prop_Number : pers.Prop_Job.Prop_Text[ilang];
 
 						var urlclass = "web_link";
 						if(commType == En_ManagerDesc.SocialNetworks)
@@ -295,7 +295,7 @@ namespace DataStructuresCS
 
 						var s = urlTmpl
 							.Replace("number", p.Prop_Number)
-							.Replace(">text<", ">" + tt + "<")
+							.Replace(">text<", ">" + linkText + "<")
 							.Replace("urlclass", urlclass);
 
 						urlStr.Append(s);
@@ -318,7 +318,7 @@ namespace DataStructuresCS
 		private string ToStringPhone(En_InterfaceLanguages ilang, string tmpl, bool callto, string appendPhone)
 		{
 			var str = new StringBuilder();
-			foreach(var pers in Prop_PresonalPhone.Values)
+			foreach(var pers in Prop_PersonalPhone.Values)
 			{
 				var subHeader = new StringBuilder(tmpl);
 				subHeader.Replace("owner", pers.Prop_Job.Prop_Text[ilang]);

@@ -5,9 +5,9 @@ namespace DataStructuresCS
     /// </summary>
     public class AnnualTurnover
     {
-        public AnnualTurnover(Currency i_Currecy)
+        public AnnualTurnover(Currency i_Currency)
         {
-            Prop_Currency = i_Currecy;
+            Prop_Currency = i_Currency;
         }
         public int Prop_Year { get; set; }
         public decimal Prop_Turnover { get; set; }

@@ -227,24 +227,24 @@ namespace DataStructuresCS
 
             RemoveTradeMarkReferences(tradeMarks);
             
-            foreach (ClassifierSub3 bdSub3 in Prop_Classifier_YP)
+            foreach (ClassifierSub3 ypSub3 in Prop_Classifier_YP)
+            {
+                ypSub3.RemoveReferences();
+            }
+
+            foreach (ClassifierSub3 bdSub3 in Prop_Classifier_BD)
             {
                 bdSub3.RemoveReferences();
             }
 
-            foreach (ClassifierSub3 ypSub2 in Prop_Classifier_BD)
+            foreach (ClassifierSub3 ypSub3 in Prop_Classifier_YP_Additional)
             {
-                ypSub2.RemoveReferences();
+                ypSub3.RemoveReferences();
             }
 
-            foreach (ClassifierSub3 bdSub3 in Prop_Classifier_YP_Additional)
+            foreach (ClassifierSub3 bdSub3 in Prop_Classifier_BD_Additional)
             {
                 bdSub3.RemoveReferences();
-            }
-
-            foreach (ClassifierSub3 ypSub2 in Prop_Classifier_BD_Additional)
-            {
-                ypSub2.RemoveReferences();
             }
 
             Prop_AdditionalInfo.Prop_ReferenceCount--;
@@ -279,16 +279,16 @@ namespace DataStructuresCS
 
             if (i_MainInfo)
             {
-                foreach (ClassifierSub3 odd in Prop_Classifier_BD)
+                foreach (ClassifierSub3 sub3 in Prop_Classifier_BD)
                 {
-                    sb.Append(odd.ToString(i_Template, i_CurrentLang));
+                    sb.Append(sub3.ToString(i_Template, i_CurrentLang));
                 }
             }
             else
             {
-                foreach (ClassifierSub3 odd in Prop_Classifier_BD_Additional)
+                foreach (ClassifierSub3 sub3 in Prop_Classifier_BD_Additional)
                 {
-                    sb.Append(odd.ToString(i_Template, i_CurrentLang));
+                    sb.Append(sub3.ToString(i_Template, i_CurrentLang));
                 }
             }
 
@@ -302,16 +302,16 @@ namespace DataStructuresCS
             StringBuilder sb = new StringBuilder();
             if (i_MainInfo)
             {
-                foreach (ClassifierSub3 odd in Prop_Classifier_YP)
+                foreach (ClassifierSub3 sub3 in Prop_Classifier_YP)
                 {
-                    sb.Append(odd.ToString(i_Template, i_CurrentLang));
+                    sb.Append(sub3.ToString(i_Template, i_CurrentLang));
                 }
             }
             else
             {
-                foreach (ClassifierSub3 odd in Prop_Classifier_YP_Additional)
+                foreach (ClassifierSub3 sub3 in Prop_Classifier_YP_Additional)
                 {
-                    sb.Append(odd.ToString(i_Template, i_CurrentLang));
+                    sb.Append(sub3.ToString(i_Template, i_CurrentLang));
                 }
             }
             // Same rule as ToStringBD, applied to the YP classifier lists.
@@ -323,7 +323,7 @@ namespace DataStructuresCS
         /// before "sum" and "currency" are replaced, so those words inside the translation would
         /// also be replaced.
         /// </summary>
-        public string ToStringTournover(Lang i_CurrentLang, string i_Template)
+        public string ToStringTurnover(Lang i_CurrentLang, string i_Template)
         {
             if (Prop_Turnover == null)
                 return "";
@@ -348,76 +348,76 @@ namespace DataStructuresCS
         {
             
 
-            List<TreeNode> tn = new List<TreeNode>();
-            var tt = new TreeNodeTextComparer() { Language = iLang, RegNo = Prop_RegNo};
-            tn.Add(new TreeNode(Ch.g_Translator.TranslateString("offer_bd_text", iLang)));
-            tn[0].Nodes.Add("General", Ch.g_Translator.TranslateString("General", iLang));
-            tn[0].Nodes.Add("Additional", Ch.g_Translator.TranslateString("Additional", iLang));
-            tn.Add(new TreeNode(Ch.g_Translator.TranslateString("offer_YP_text", iLang)));
-            tn[1].Nodes.Add("General", Ch.g_Translator.TranslateString("General", iLang));
-            tn[1].Nodes.Add("Additional", Ch.g_Translator.TranslateString("Additional", iLang));
-            AddNodes(Prop_Classifier_BD, tn[0].Nodes["General"], iLang);
-            AddNodes(Prop_Classifier_BD_Additional, tn[0].Nodes["Additional"], iLang);
-            AddNodes(Prop_Classifier_YP, tn[1].Nodes["General"], iLang);
-            AddNodes(Prop_Classifier_YP_Additional, tn[1].Nodes["Additional"], iLang);
+            List<TreeNode> roots = new List<TreeNode>();
+            var comparer = new TreeNodeTextComparer() { Language = iLang, RegNo = Prop_RegNo};
+            roots.Add(new TreeNode(Ch.g_Translator.TranslateString("offer_bd_text", iLang)));
+            roots[0].Nodes.Add("General", Ch.g_Translator.TranslateString("General", iLang));
+            roots[0].Nodes.Add("Additional", Ch.g_Translator.TranslateString("Additional", iLang));
+            roots.Add(new TreeNode(Ch.g_Translator.TranslateString("offer_YP_text", iLang)));
+            roots[1].Nodes.Add("General", Ch.g_Translator.TranslateString("General", iLang));
+            roots[1].Nodes.Add("Additional", Ch.g_Translator.TranslateString("Additional", iLang));
+            AddNodes(Prop_Classifier_BD, roots[0].Nodes["General"], iLang);
+            AddNodes(Prop_Classifier_BD_Additional, roots[0].Nodes["Additional"], iLang);
+            AddNodes(Prop_Classifier_YP, roots[1].Nodes["General"], iLang);
+            AddNodes(Prop_Classifier_YP_Additional, roots[1].Nodes["Additional"], iLang);
             // Pruning must run before the empty-root checks, because a root only becomes empty
             // after its blank children are removed.
-            RemoveBlankNodes(tn[0]);
-            RemoveBlankNodes(tn[1]);
-            // Index 1 is removed before index 0, so tn[0] still refers to the BD root when it is
+            RemoveBlankNodes(roots[0]);
+            RemoveBlankNodes(roots[1]);
+            // Index 1 is removed before index 0, so roots[0] still refers to the BD root when it is
             // tested.
-            if (tn[1].Nodes.Count == 0)
+            if (roots[1].Nodes.Count == 0)
             {
-                tn.Remove(tn[1]);
+                roots.Remove(roots[1]);
             }
-            if (tn[0].Nodes.Count == 0)
+            if (roots[0].Nodes.Count == 0)
             {
-                tn.Remove(tn[0]);
+                roots.Remove(roots[0]);
             }
 
-            foreach (TreeNode stn in tn)
+            foreach (TreeNode root in roots)
             {
-                foreach (TreeNode ttn in stn.Nodes)
+                foreach (TreeNode part in root.Nodes)
                 {
                     // TreeNodeCollection cannot sort in place. Each level is copied to a list,
                     // cleared, sorted, then added back.
-                    List<TreeNode> ttnNodes = new List<TreeNode>();
-                    foreach (TreeNode tttn in ttn.Nodes)
+                    List<TreeNode> level1Nodes = new List<TreeNode>();
+                    foreach (TreeNode level1 in part.Nodes)
                     {
-                        ttnNodes.Add(tttn);
+                        level1Nodes.Add(level1);
 
-                        List<TreeNode> tttnNodes = new List<TreeNode>();
-                        foreach (TreeNode ttttn in tttn.Nodes)
+                        List<TreeNode> level2Nodes = new List<TreeNode>();
+                        foreach (TreeNode level2 in level1.Nodes)
                         {
-                            tttnNodes.Add(ttttn);
-                            List<TreeNode> ttttnNodes = new List<TreeNode>();
-                            foreach (TreeNode tttttn in ttttn.Nodes)
+                            level2Nodes.Add(level2);
+                            List<TreeNode> level3Nodes = new List<TreeNode>();
+                            foreach (TreeNode level3 in level2.Nodes)
                             {
-                                ttttnNodes.Add(tttttn);
+                                level3Nodes.Add(level3);
                             }
-                            ttttn.Nodes.Clear();
+                            level2.Nodes.Clear();
                             // Only the leaf level (ClassifierSub3) can sort by this organization's
                             // own rating. The upper levels always use the classifier's general
                             // rating.
                             if (sortByOrg)
-                                ttttnNodes.Sort(tt.CompareByOrgRatingAndSort);
+                                level3Nodes.Sort(comparer.CompareByOrgRatingAndSort);
                             else
-                                ttttnNodes.Sort(tt.CompareByRatingAndSort);
-                            ttttn.Nodes.AddRange(ttttnNodes.ToArray());
+                                level3Nodes.Sort(comparer.CompareByRatingAndSort);
+                            level2.Nodes.AddRange(level3Nodes.ToArray());
                         }
-                        tttn.Nodes.Clear();
-                        tttnNodes.Sort(tt.CompareByRatingAndSort);
-                        tttn.Nodes.AddRange(tttnNodes.ToArray());
+                        level1.Nodes.Clear();
+                        level2Nodes.Sort(comparer.CompareByRatingAndSort);
+                        level1.Nodes.AddRange(level2Nodes.ToArray());
 
                     }
-                    ttn.Nodes.Clear();
-                    ttnNodes.Sort(tt.CompareByRatingAndSort);
-                    ttn.Nodes.AddRange(ttnNodes.ToArray());
+                    part.Nodes.Clear();
+                    level1Nodes.Sort(comparer.CompareByRatingAndSort);
+                    part.Nodes.AddRange(level1Nodes.ToArray());
                 }
 
             }
 
-            return tn.ToArray();
+            return roots.ToArray();
         }
 
         /// <summary>
@@ -518,7 +518,7 @@ namespace DataStructuresCS
         /// <summary>
         /// Linear search by KodMark. It returns the first match, or null when nothing matches.
         /// </summary>
-        public TradeMark GetTadeMarkExportId(int bufferId) {
+        public TradeMark GetTradeMarkExportId(int bufferId) {
             foreach(var tm in Prop_Trade_Name.Values) {
                 if(tm.KodMark==bufferId) {
                     return tm;
@@ -568,7 +568,7 @@ namespace DataStructuresCS
         }
         #region static_members
 
-        private static Dictionary<string, string> static_SweepCharacters_values;
+        private static Dictionary<string, string> sweptTexts;
 
         /// <summary>
         /// Normalizes text for comparison. It drops quotes, punctuation and spaces, folds the
@@ -576,15 +576,15 @@ namespace DataStructuresCS
         /// </summary>
         public static string SweepCharacters(string iStr)
         {
-            static_SweepCharacters_values = new Dictionary<string, string>();
-            if (!static_SweepCharacters_values.ContainsKey(iStr))
+            sweptTexts = new Dictionary<string, string>();
+            if (!sweptTexts.ContainsKey(iStr))
             {
-                static_SweepCharacters_values[iStr] = CorrectNumbers(iStr.Replace("«", "").Replace("\"", "").Replace("ՈՒ", "Ւ").Replace("Ու", "Ւ").Replace("ու", "ւ").Replace("եւ", "օ").Replace("-", "").Replace("(", "").Replace("   ", "").Replace(":", "").Replace(",", "").Replace("'", "").Replace("`", "")).Replace(" ", "");
+                sweptTexts[iStr] = CorrectNumbers(iStr.Replace("«", "").Replace("\"", "").Replace("ՈՒ", "Ւ").Replace("Ու", "Ւ").Replace("ու", "ւ").Replace("եւ", "օ").Replace("-", "").Replace("(", "").Replace("   ", "").Replace(":", "").Replace(",", "").Replace("'", "").Replace("`", "")).Replace(" ", "");
             }
-            return static_SweepCharacters_values[iStr];
+            return sweptTexts[iStr];
         }
 
-        private static Regex static_CorrectNumbers_reg;
+        private static Regex digitRuns;
 
         private static string MatchNumber(Match m)
         {
@@ -596,8 +596,8 @@ namespace DataStructuresCS
 
         private static string CorrectNumbers(string iStr)
         {
-            static_CorrectNumbers_reg = new Regex(@"\d+");
-            return static_CorrectNumbers_reg.Replace(iStr, MatchNumber);
+            digitRuns = new Regex(@"\d+");
+            return digitRuns.Replace(iStr, MatchNumber);
         }
         #endregion
         /// <summary>

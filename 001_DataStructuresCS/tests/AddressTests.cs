@@ -20,7 +20,7 @@ namespace DataStructuresCS.Tests
 		public void RendersTheAddressWithItsPhones()
 		{
 			var a = Address();
-			a.Prop_PresonalPhone[1] = Person("Director", At(9, 0), At(18, 0), Phone("374", "10", "123456", "mobile"), Phone("374", "10", "654321"));
+			a.Prop_PersonalPhone[1] = Person("Director", At(9, 0), At(18, 0), Phone("374", "10", "123456", "mobile"), Phone("374", "10", "654321"));
 			Assert.Equal($"<DIV>  Armenia, 0010, Yerevan, Kentron, Abovyan, 5   <DIV>• Director (09:00-18:00):  +374-10-123456 mobile,{NL} +374-10-654321{NL}<DIV></DIV>",
 				a.ToString(ENG, AddressPattern, PersonPattern, AddressSeparators, false, null, ","));
 		}
@@ -31,7 +31,7 @@ namespace DataStructuresCS.Tests
 			var a = Address();
 			a.WorkDaysWithTimes.Add(new WorkDaysWithTimes { Mon = true, Tue = false, Wed = false, Thu = false, Fri = false, Sat = false, Sun = false,
 				StartTime = At(9, 0), EndTime = At(18, 0), BeginBreak = a.ConstEmptyDate, EndBreak = a.ConstEmptyDate });
-			a.Prop_PresonalPhone[1] = Person("", At(0, 0), At(0, 0), Phone("374", "10", "123456", "mobile"));
+			a.Prop_PersonalPhone[1] = Person("", At(0, 0), At(0, 0), Phone("374", "10", "123456", "mobile"));
 			Assert.Equal(" <span style=\"cursor:pointer;\" title='Old street name for popupLenin'>Abovyan</span>|<div class=\"work_hours\">Mon 09:00-18:00</div>|"
 				+ "(Around the clock)  <a href=\"tel:+37410123456\" class=\"call\">+374-10-123456<span>mobile</span></a>" + NL,
 				a.ToString(ENG, "street|_work_days_|p_h_o_n_e", "(work_hours_start-work_hours_end) p_h_o_n_e", "[|]", true, "Lenin"));
@@ -41,7 +41,7 @@ namespace DataStructuresCS.Tests
 		public void RendersFaxLinksWithoutUnsetHours()
 		{
 			var a = Address();
-			a.Prop_PresonalFax[1] = Person("", a.ConstEmptyDate, a.ConstEmptyDate, Phone("374", "10", "111111", "(Fax)"), Phone("", "", "222222", "(Fax)"));
+			a.Prop_PersonalFax[1] = Person("", a.ConstEmptyDate, a.ConstEmptyDate, Phone("374", "10", "111111", "(Fax)"), Phone("", "", "222222", "(Fax)"));
 			Assert.Equal("<DIV>•  : <a class=\"fax_link\"> +374-10-111111 (Fax)</a>\r\n<a class=\"fax_link\"> 222222 (Fax)</a>\r\n </DIV>",
 				a.ToStringFax(ENG, FaxPattern, FaxSeparators));
 		}

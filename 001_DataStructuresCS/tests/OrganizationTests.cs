@@ -38,10 +38,10 @@ namespace DataStructuresCS.Tests
 			Assert.Equal("Slippers - Footwear (Clothing)", org.ToStringYP(true, ENG, template, separators));
 			Assert.Equal("", org.ToStringYP(false, ENG, template, separators));
 
-			Assert.Equal("", org.ToStringTournover(ENG, "sum currency (_year_ _YearText_)"));
+			Assert.Equal("", org.ToStringTurnover(ENG, "sum currency (_year_ _YearText_)"));
 			var amd = new Currency(1, true); amd.Prop_Text[ENG] = "AMD";
 			org.Prop_Turnover = new AnnualTurnover(amd) { Prop_Year = 2019, Prop_Turnover = 1500000 };
-			Assert.Equal("1500000 AMD (2019 _YearText_)", org.ToStringTournover(ENG, "sum currency (_year_ _YearText_)"));
+			Assert.Equal("1500000 AMD (2019 _YearText_)", org.ToStringTurnover(ENG, "sum currency (_year_ _YearText_)"));
 
 			org.Prop_OrganizationName[ARM] = "«Ալֆա» Առևտուր";
 			org.Prop_OrganizationName[RUS] = "..\"Альфа\" Торговля";
@@ -130,8 +130,8 @@ namespace DataStructuresCS.Tests
 			org.Prop_Trade_Name[key] = mark;
 			org.Prop_Trade_Rating[key] = 12;
 			Assert.Equal("00000012acme00200010003", org.GetTradeMarkSortKey(key, ENG));
-			Assert.Same(mark, org.GetTadeMarkExportId(55));
-			Assert.Null(org.GetTadeMarkExportId(5));
+			Assert.Same(mark, org.GetTradeMarkExportId(55));
+			Assert.Null(org.GetTradeMarkExportId(5));
 		}
 
 		[Fact]
@@ -159,7 +159,7 @@ namespace DataStructuresCS.Tests
 			foreach (var p in typeof(Address).GetProperties().Where(p => p.PropertyType == typeof(MultiLanguageText)))
 				once((MultiLanguageText)p.GetValue(address));
 			var phone = Phone("374", "10", "123456"); once(phone.Prop_Type);
-			address.Prop_PresonalPhone[1] = Person("", address.ConstEmptyDate, address.ConstEmptyDate, phone); once(address.Prop_PresonalPhone[1].Prop_Job);
+			address.Prop_PersonalPhone[1] = Person("", address.ConstEmptyDate, address.ConstEmptyDate, phone); once(address.Prop_PersonalPhone[1].Prop_Job);
 			var social = Person("kept", address.ConstEmptyDate, address.ConstEmptyDate); social.Prop_Job.Prop_ReferenceCount = 1;
 			address.PersonalSocial[1] = social;
 			org.Prop_Address[1] = address;
@@ -168,7 +168,7 @@ namespace DataStructuresCS.Tests
 
 			Assert.All(counted, r => Assert.Equal(0, r.Prop_ReferenceCount));
 			Assert.Equal(1, top.Prop_ReferenceCount);
-			Assert.Empty(address.Prop_PresonalPhone);
+			Assert.Empty(address.Prop_PersonalPhone);
 			Assert.Same(social, address.PersonalSocial[1]);
 			Assert.Equal(1, social.Prop_Job.Prop_ReferenceCount);
 		}

@@ -519,7 +519,7 @@ Partial Public Class Form_Search
             Dim adr As Address = CType(ad, Address)
             ' E-mail addresses are read from the Prop_Phones list of each personal entry, and each
             ' entry gets one bullet line.
-            For Each br2 As Personal In adr.Prop_PresonalEMail().Values
+            For Each br2 As Personal In adr.Prop_PersonalEMail().Values
                 Dim br As Personal = CType(br2, Personal)
                 Dim job As String = br.Prop_Job().Prop_Text(m_OrgInfoDisplayingLan)
 

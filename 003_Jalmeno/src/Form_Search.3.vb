@@ -175,7 +175,7 @@ Partial Public Class Form_Search
         Dim MyBuilder As New System.Text.StringBuilder
         Dim formatStr As String = "sum currency (_year_ _YearText_)"
 
-        Dim MyBuilderNext As String = org.ToStringTournover(Me.m_OrgInfoDisplayingLan, formatStr)
+        Dim MyBuilderNext As String = org.ToStringTurnover(Me.m_OrgInfoDisplayingLan, formatStr)
         If MyBuilderNext <> "" Then
             MyBuilder.Append(MyBuilderNext)
         Else

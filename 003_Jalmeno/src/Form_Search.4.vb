@@ -265,7 +265,7 @@ Partial Public Class Form_Search
         query.Append(" ORDER BY ordering ")
 
         Dim dt = Me.ExecuteQuery(query.ToString)
-        adr.Prop_PresonalPhone.Clear()
+        adr.Prop_PersonalPhone.Clear()
 
         For Each row As DataRow In dt.Rows
             Dim id = CInt(row(0))
@@ -285,7 +285,7 @@ Partial Public Class Form_Search
             End If
 
             GetPhoneFax(id, pers, "telephone")
-            adr.Prop_PresonalPhone.Add(id, pers)
+            adr.Prop_PersonalPhone.Add(id, pers)
 
         Next row
 
@@ -303,7 +303,7 @@ Partial Public Class Form_Search
         query.Append(" ORDER BY ordering ")
 
         Dim dt = Me.ExecuteQuery(query.ToString)
-        adr.Prop_PresonalFax.Clear()
+        adr.Prop_PersonalFax.Clear()
 
         For Each row As DataRow In dt.Rows
             Dim id = CInt(row(0))
@@ -319,7 +319,7 @@ Partial Public Class Form_Search
             End If
 
             GetPhoneFax(id, pers, "fax")
-            adr.Prop_PresonalFax.Add(id, pers)
+            adr.Prop_PersonalFax.Add(id, pers)
 
         Next row
 
@@ -337,7 +337,7 @@ Partial Public Class Form_Search
         query.Append(" ORDER BY ordering ")
 
         Dim dt = Me.ExecuteQuery(query.ToString)
-        adr.Prop_PresonalURL.Clear()
+        adr.Prop_PersonalURL.Clear()
 
         For Each row As DataRow In dt.Rows
             Dim id = CInt(row(0))
@@ -345,7 +345,7 @@ Partial Public Class Form_Search
 
             pers.Prop_Job = Me.m_Jobs(CInt(row(1)))
             GetMailURL(id, pers, "url")
-            adr.Prop_PresonalURL.Add(id, pers)
+            adr.Prop_PersonalURL.Add(id, pers)
 
         Next row
 
@@ -363,7 +363,7 @@ Partial Public Class Form_Search
         query.Append(" ORDER BY ordering ")
 
         Dim dt = Me.ExecuteQuery(query.ToString)
-        adr.Prop_PresonalEMail.Clear()
+        adr.Prop_PersonalEMail.Clear()
 
         For Each row As DataRow In dt.Rows
             Dim id = CInt(row(0))
@@ -371,7 +371,7 @@ Partial Public Class Form_Search
 
             pers.Prop_Job = Me.m_Jobs(CInt(row(1)))
             GetMailURL(id, pers, "e_mail")
-            adr.Prop_PresonalEMail.Add(id, pers)
+            adr.Prop_PersonalEMail.Add(id, pers)
 
         Next row
 
