@@ -188,7 +188,7 @@ CREATE TABLE offers_YP (
   type INTEGER NOT NULL,
   PRIMARY KEY (firm_main_id, offer_YP_sub3_id, type));
 
--- see-too links, read by GetSeeToo2/GetSeeToo3 (Form_Search.5.vb)
+-- see-too links, read by GetSeeToo2/GetSeeToo3 (Form_Search.SeeTooAndOfferBD.vb)
 CREATE TABLE bd_see_too2 (offer_bd_sub2_id INTEGER NOT NULL REFERENCES offer_bd_sub2(id), offer_bd_sub2_id_to INTEGER NOT NULL REFERENCES offer_bd_sub2(id));
 CREATE TABLE bd_see_too3 (offer_bd_sub3_id INTEGER NOT NULL REFERENCES offer_bd_sub3(id), offer_bd_sub3_id_to INTEGER NOT NULL REFERENCES offer_bd_sub3(id));
 CREATE TABLE YP_see_too2 (offer_YP_sub2_id INTEGER NOT NULL REFERENCES offer_YP_sub2(id), offer_YP_sub2_id_to INTEGER NOT NULL REFERENCES offer_YP_sub2(id));
