@@ -392,7 +392,7 @@ Public Class Form_Classificator
                 ' A checked root returns every level-3 ID of its own directory, whether shown or not.
                 CType(TreeView_Offers.Nodes(0).Tag, List(Of Integer)).AddRange(AllToList(If(TreeView_Offers.Nodes(0).Tag Is m_SelectedOffersBD, m_OfferBD, m_OfferYP).Values))
             Else
-                For Each subNode1 As TreeNode In CType(TreeView_Offers.Nodes(0), TreeNode).Nodes
+                For Each subNode1 As TreeNode In TreeView_Offers.Nodes(0).Nodes
                     If subNode1.Checked Then
                         ' The highest checked node on each path decides; check states below it are
                         ' not read.
@@ -417,7 +417,7 @@ Public Class Form_Classificator
                 If TreeView_Offers.Nodes(1).Checked Then
                     CType(TreeView_Offers.Nodes(1).Tag, List(Of Integer)).AddRange(AllToList(m_OfferYP.Values))
                 Else
-                    For Each subNode1 As TreeNode In CType(TreeView_Offers.Nodes(1), TreeNode).Nodes
+                    For Each subNode1 As TreeNode In TreeView_Offers.Nodes(1).Nodes
                         If subNode1.Checked Then
                             CType(TreeView_Offers.Nodes(1).Tag, List(Of Integer)).AddRange(GetSub3IDs(subNode1))
                         Else

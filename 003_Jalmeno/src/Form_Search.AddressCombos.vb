@@ -67,7 +67,7 @@ Partial Public Class Form_Search
         'Fill the controls
         FillCountry()
         FillMarz()
-        FillTownVilage()
+        FillTownVillage()
         FillCommunity()
         FillDistrict()
         FillStreet()
@@ -143,7 +143,7 @@ Partial Public Class Form_Search
     Private Sub GetFillingAddresses()
         GetFillingCountry()
         GetFillingMarz()
-        GetFillingTownVilage()
+        GetFillingTownVillage()
         GetFillingCommunity()
 
         GetFillingDistrict()
@@ -191,17 +191,17 @@ Partial Public Class Form_Search
         End If
 
     End Sub
-    Private Sub FillTownVilage()
+    Private Sub FillTownVillage()
 
         Me.ComboBox_Town.DataSource = New List(Of Town)()
 
-        Dim source = New List(Of GeoInfo)(m_FillTownVilage)
+        Dim source = New List(Of GeoInfo)(m_FillTownVillage)
         source.Insert(0, New Town(-1, New DataStructuresCS.MultiLanguageText(-1, True, "<any>")))
 
         Me.ComboBox_Town.DataSource = source
         Me.ComboBox_Town.OtherSource = GetAllLangs(source)
 
-        If Me.m_FillTownVilage.Count > 0 Then
+        If Me.m_FillTownVillage.Count > 0 Then
             Me.ComboBox_Town.SelectedIndex = 0
         End If
 

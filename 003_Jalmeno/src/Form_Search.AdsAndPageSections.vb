@@ -39,12 +39,12 @@ Partial Public Class Form_Search
             logoImgStream.Close()
             Throw
         End Try
-        Dim logNodes As Xml.XmlNodeList = logoDoc.GetElementsByTagName("Logo")
+        Dim logoNodes As Xml.XmlNodeList = logoDoc.GetElementsByTagName("Logo")
         Dim dictLogoId_RegNo As New Dictionary(Of Integer, Integer)
         ' Images are read back to back in the order of the Logo nodes, so each node's third child
         ' must equal its image's byte length. The stream advances only for nodes whose three
         ' values all convert to Integer.
-        For Each logoNode As Xml.XmlNode In logNodes
+        For Each logoNode As Xml.XmlNode In logoNodes
             Try
                 Dim id As Integer = CInt(logoNode.ChildNodes(0).InnerText)
                 Dim RegNumber As Integer = CInt(logoNode.ChildNodes(1).InnerText)
@@ -200,17 +200,14 @@ Partial Public Class Form_Search
         ' Each part appears only when it is non-empty in the interface language, but the text
         ' shown is taken in the info language.
         If (org.Prop_OrganizationName(m_CurrentDisplayLang) <> "") Then
-            Dim st = org.Prop_OrganizationName(m_OrgInfoDisplayingLan)
-            header.AppendFormat("{0}", st)
+            header.AppendFormat("{0}", org.Prop_OrganizationName(m_OrgInfoDisplayingLan))
         End If
 
         If (Not org.Prop_LegalForm Is Nothing) AndAlso (org.Prop_LegalForm.Prop_Text(m_CurrentDisplayLang) <> "") Then
-            Dim st = org.Prop_LegalForm.Prop_Text(m_OrgInfoDisplayingLan)
-            header.AppendFormat(" {0}", st)
+            header.AppendFormat(" {0}", org.Prop_LegalForm.Prop_Text(m_OrgInfoDisplayingLan))
         End If
         If (Not org.Prop_Head_Org Is Nothing) AndAlso (org.Prop_Head_Org.Prop_Text(m_CurrentDisplayLang) <> "") Then
-            Dim st = org.Prop_Head_Org.Prop_Text(m_OrgInfoDisplayingLan)
-            header.AppendFormat(" {0}", st)
+            header.AppendFormat(" {0}", org.Prop_Head_Org.Prop_Text(m_OrgInfoDisplayingLan))
         End If
 
         header.Append("</td></tr>")
@@ -349,7 +346,7 @@ Partial Public Class Form_Search
             bt = True
         End If
 
-        Dim trademark As String = GenerateTrdaeMark(org)
+        Dim trademark As String = GenerateTradeMark(org)
 
         If (trademark <> "") Then
             If bt Then
@@ -456,8 +453,8 @@ Partial Public Class Form_Search
 
             ' When the street has an old name, that name in the info language is passed along with
             ' the address.
-            If m_Old_Street.ContainsKey(DirectCast(br.Prop_Street, ReferenceKey).Prop_BufferID) Then
-                addr.Append(br.ToString(m_OrgInfoDisplayingLan, address_pattern, default_address_pattern, alt_address_separator, False, m_Old_Street(DirectCast(br.Prop_Street, ReferenceKey).Prop_BufferID).Prop_Text(m_OrgInfoDisplayingLan), ","))
+            If m_Old_Street.ContainsKey(br.Prop_Street.Prop_BufferID) Then
+                addr.Append(br.ToString(m_OrgInfoDisplayingLan, address_pattern, default_address_pattern, alt_address_separator, False, m_Old_Street(br.Prop_Street.Prop_BufferID).Prop_Text(m_OrgInfoDisplayingLan), ","))
             Else
                 addr.Append(br.ToString(m_OrgInfoDisplayingLan, address_pattern, default_address_pattern, alt_address_separator, False, Nothing, ","))
             End If
@@ -515,12 +512,10 @@ Partial Public Class Form_Search
     Private Function GenerateEMail(ByVal org As Organization) As String
         Dim mail As New Text.StringBuilder()
         Dim cln As String = Ch.g_Translator.TranslateString(":", m_OrgInfoDisplayingLan)
-        For Each ad As Address In org.Prop_Address.Values
-            Dim adr As Address = CType(ad, Address)
+        For Each adr As Address In org.Prop_Address.Values
             ' E-mail addresses are read from the Prop_Phones list of each personal entry, and each
             ' entry gets one bullet line.
-            For Each br2 As Personal In adr.Prop_PersonalEMail().Values
-                Dim br As Personal = CType(br2, Personal)
+            For Each br As Personal In adr.Prop_PersonalEMail().Values
                 Dim job As String = br.Prop_Job().Prop_Text(m_OrgInfoDisplayingLan)
 
                 mail.Append("<DIV>• ")

@@ -397,8 +397,8 @@ Partial Public Class Form_Search
 
         m_FillCountry.Sort(AddressOf GeoInfo.CompareSort)
     End Sub
-    Private Sub GetFillingTownVilage()
-        If m_FillTownVilage.Count = 0 Then
+    Private Sub GetFillingTownVillage()
+        If m_FillTownVillage.Count = 0 Then
 
             Dim query As New StringBuilder
             query.AppendLine(" SELECT town_id ")
@@ -409,14 +409,14 @@ Partial Public Class Form_Search
 
             For Each row As DataRow In table.Rows
                 If CInt(row(0)) > 1 Then
-                    m_FillTownVilage.Add(New Town(CInt(row(0)), m_Towns(CInt(row(0)))))
+                    m_FillTownVillage.Add(New Town(CInt(row(0)), m_Towns(CInt(row(0)))))
                 Else
-                    m_FillTownVilage.Add(New Town(CInt(row(0)), New MultiLanguageText(1, True, "<empty>")))
+                    m_FillTownVillage.Add(New Town(CInt(row(0)), New MultiLanguageText(1, True, "<empty>")))
                 End If
             Next
         End If
 
-        m_FillTownVilage.Sort()
+        m_FillTownVillage.Sort()
     End Sub
     Private Sub GetFillingCommunity()
         If m_FillCommunity.Count = 0 Then

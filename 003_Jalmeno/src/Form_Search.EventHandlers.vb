@@ -42,7 +42,7 @@ Partial Public Class Form_Search
         End Try
     End Sub
 
-    Private Sub Form_Serch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form_Search_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         My.Resources.Banner.Save(m_tmpBannerFile)
 
@@ -85,8 +85,8 @@ Partial Public Class Form_Search
 
 #Region "Offers"
 
-    Private Sub Button_OffersBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Filter.Click
-        Dim m_PrevCursore As Cursor = Me.Cursor
+    Private Sub Button_Filter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Filter.Click
+        Dim prevCursor As Cursor = Me.Cursor
         Me.Cursor = Cursors.WaitCursor
 
         Using m_FormClassificator As New Form_Classificator(m_OfferBD, m_OfferYP, m_CurrentDisplayLang, m_SeeToo2BD, m_SeeToo3BD, m_SeeToo2YP, m_SeeToo3YP)
@@ -94,7 +94,7 @@ Partial Public Class Form_Search
                 ' The filter is used only when it is not the "<any>" placeholder. "=>" is swapped
                 ' for a marker before splitting on spaces, and empty entries are dropped so
                 ' repeated spaces add no terms.
-                m_FormClassificator.FillTree(CType(TextBox_OffersFilter.Text.Replace("=>", "mY^546%%&veRy%$##uniQue++_Str!ng").Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries), String()))
+                m_FormClassificator.FillTree(TextBox_OffersFilter.Text.Replace("=>", "mY^546%%&veRy%$##uniQue++_Str!ng").Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries))
 
             End If
 
@@ -130,7 +130,7 @@ Partial Public Class Form_Search
                 Button_Find.Focus()
             End If
         End Using
-        Me.Cursor = m_PrevCursore
+        Me.Cursor = prevCursor
     End Sub
 
     Private Sub Button_Find_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Find.Click
@@ -262,7 +262,7 @@ Partial Public Class Form_Search
 
     End Sub
 
-    Private Sub DataGridView_SearchResult_Selecti(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView_SearchResult.CellClick
+    Private Sub DataGridView_SearchResult_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView_SearchResult.CellClick
         If DataGridView_SearchResult.Columns.Count <= 0 Then
             Return
         End If
@@ -296,14 +296,14 @@ Partial Public Class Form_Search
     ''' A collapsed node counts only its own row, while an expanded node also adds every descendant.
     ''' For example, an expanded 16-pixel node with two collapsed 16-pixel children gives 48.
     ''' </summary>
-    Private Function GetTreeViewHeigth(ByVal node As TreeNode) As Integer
+    Private Function GetTreeViewHeight(ByVal node As TreeNode) As Integer
         If node.IsExpanded Then
-            Dim heigth As Integer = node.Bounds.Height
+            Dim height As Integer = node.Bounds.Height
             For Each m_SubNode As TreeNode In node.Nodes
-                heigth += GetTreeViewHeigth(m_SubNode)
+                height += GetTreeViewHeight(m_SubNode)
             Next
 
-            Return heigth
+            Return height
         End If
 
         Return node.Bounds.Height
@@ -406,7 +406,7 @@ Partial Public Class Form_Search
         ShowOrganizationInfo(m_Organisations(DataGridView_SearchResult.SelectedCells(0).RowIndex), En_ShowInfoMode.SHOW_BROWSE)
     End Sub
 
-    Private Sub Form_Serch_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub Form_Search_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         WindowState = FormWindowState.Maximized
 
         ' This is set in Shown after maximizing, when the final widths are known. The extra 24
@@ -421,7 +421,7 @@ Partial Public Class Form_Search
         ' Index 0 is "<any>". Choosing it on either box refills both lists in full and resets both
         ' boxes to "<any>".
         If ComboBox_YearEstFrom.SelectedIndex <= 0 Then
-            FillYeareEstablished(True)
+            FillYearEstablished(True)
             ComboBox_YearEstFrom.SelectedIndex = 0
             ComboBox_YearEstTo.SelectedIndex = 0
 
@@ -466,7 +466,7 @@ Partial Public Class Form_Search
 
     Private Sub ComboBox_YearEstTo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_YearEstTo.SelectedIndexChanged
         If ComboBox_YearEstTo.SelectedIndex <= 0 Then
-            FillYeareEstablished(True)
+            FillYearEstablished(True)
             ComboBox_YearEstFrom.SelectedIndex = 0
             ComboBox_YearEstTo.SelectedIndex = 0
 
@@ -628,27 +628,27 @@ Partial Public Class Form_Search
 #Region "MenuStrip"
 
     Private Sub ArmenianToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ArmenianToolStripMenuItem.Click
-        TrenslateForm(En_InterfaceLanguages.ARM)
+        TranslateForm(En_InterfaceLanguages.ARM)
         RadioButton_AM.Checked = True
         RadioButton_Armenian.Checked = True
         Button_Find.Focus()
     End Sub
 
     Private Sub RussianToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RussianToolStripMenuItem.Click
-        TrenslateForm(En_InterfaceLanguages.RUS)
+        TranslateForm(En_InterfaceLanguages.RUS)
         RadioButton_RU.Checked = True
         RadioButton_Russian.Checked = True
         Button_Find.Focus()
     End Sub
 
     Private Sub EnglishToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnglishToolStripMenuItem.Click
-        TrenslateForm(En_InterfaceLanguages.ENG)
+        TranslateForm(En_InterfaceLanguages.ENG)
         RadioButton_EN.Checked = True
         RadioButton_English.Checked = True
         Button_Find.Focus()
     End Sub
 
-    Private Sub ComboBox_AutoCompelte_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_Country.LostFocus, ComboBox_TradeMark.LostFocus
+    Private Sub ComboBox_AutoComplete_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_Country.LostFocus, ComboBox_TradeMark.LostFocus
         Dim m_ComboBox As ComboBox = CType(sender, ComboBox)
 
         ' The typed text must equal an item's display text exactly. With no match, the box falls
@@ -710,7 +710,7 @@ Partial Public Class Form_Search
 
 #Region "About menu"
 
-    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForuserToolStripMenuItem.Click
+    Private Sub ForuserToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForuserToolStripMenuItem.Click
         Using m_AboutForm As New Form_About
             m_AboutForm.Text = CType(sender, ToolStripItem).Text
 

@@ -33,7 +33,7 @@ Partial Class Form_Search
     'List of ids of countries,marzes (states), cities etc. that are showed to be selected in the search form.
     Dim m_FillCountry As New List(Of GeoInfo)
     Dim m_FillMarz As New List(Of GeoInfo)
-    Dim m_FillTownVilage As New List(Of GeoInfo)
+    Dim m_FillTownVillage As New List(Of GeoInfo)
     Dim m_FillCommunity As New List(Of GeoInfo)
     Dim m_FillDistrict As New List(Of GeoInfo)
     Dim m_FillStreet As New List(Of GeoInfo)
@@ -197,7 +197,7 @@ Partial Class Form_Search
         End Select
     End Sub
 
-    Private Sub TrenslateForm(ByVal i_InterfaceLang As SmartTranslateForm.En_InterfaceLanguages)
+    Private Sub TranslateForm(ByVal i_InterfaceLang As SmartTranslateForm.En_InterfaceLanguages)
         'Translating Buttons and Lables and all others
         MultiLanguageText.Prop_CurrentLanguage = i_InterfaceLang
         GeoInfo.Language = i_InterfaceLang
@@ -205,7 +205,7 @@ Partial Class Form_Search
         ' "<any>" and "any" texts using m_CurrentDisplayLang.
         m_CurrentDisplayLang = i_InterfaceLang
         SmartTranslateForm.Ch.g_Translator.Current_Language = i_InterfaceLang
-        TreanslateControls(i_InterfaceLang, Me)
+        TranslateControls(i_InterfaceLang, Me)
 
         RadioButton_AM.Text = SmartTranslateForm.Ch.g_Translator.TranslateString("AM", i_InterfaceLang)
         RadioButton_RU.Text = SmartTranslateForm.Ch.g_Translator.TranslateString("RU", i_InterfaceLang)
@@ -237,7 +237,7 @@ Partial Class Form_Search
     ''' Walks the whole control tree recursively. Only controls with a Tag are retitled, with the
     ''' Tag used as the translation key. Children are visited whether or not their parent has a Tag.
     ''' </summary>
-    Private Sub TreanslateControls(ByVal i_CurrLang As SmartTranslateForm.En_InterfaceLanguages, ByVal i_control As Control)
+    Private Sub TranslateControls(ByVal i_CurrLang As SmartTranslateForm.En_InterfaceLanguages, ByVal i_control As Control)
 
         If Not (i_control.Tag Is Nothing) Then
             Try
@@ -249,13 +249,13 @@ Partial Class Form_Search
             End Try
         End If
         For Each control_item As Control In i_control.Controls
-            TreanslateControls(i_CurrLang, control_item)
+            TranslateControls(i_CurrLang, control_item)
         Next
     End Sub
 
 
     ''' <summary>
-    ''' Unlike TreanslateControls, there is no Try here. Every listed menu item must have a Tag, or
+    ''' Unlike TranslateControls, there is no Try here. Every listed menu item must have a Tag, or
     ''' Tag.ToString throws a NullReferenceException.
     ''' </summary>
     Private Sub TranslateMenu(ByVal i_CurrLang As SmartTranslateForm.En_InterfaceLanguages)
@@ -371,15 +371,15 @@ Partial Class Form_Search
     ''' meets the panel's bottom. With False, the height is reduced so the browser sits 10 pixels
     ''' clear of GroupBox1's bottom edge.
     ''' </summary>
-    Private Sub Nonsense(Optional ByVal n_dir As Boolean = True)
-        If n_dir Then
+    Private Sub HideInfoLanguageChoice(Optional ByVal hide As Boolean = True)
+        If hide Then
             GroupBox1.Visible = False
 
             RadioButton_Armenian.Visible = False
             RadioButton_Russian.Visible = False
             RadioButton_English.Visible = False
 
-            WebBrowser_General.Size = New System.Drawing.Size(WebBrowser_General.Size.Width, (Panel1.Height - 0 - WebBrowser_General.Location.Y))
+            WebBrowser_General.Size = New System.Drawing.Size(WebBrowser_General.Size.Width, (Panel1.Height - WebBrowser_General.Location.Y))
         Else
 
             GroupBox1.Visible = True
@@ -459,7 +459,7 @@ Partial Class Form_Search
 
         ' True hides the result-language options and stretches the banner browser to the bottom of
         ' Panel1.
-        Nonsense(True)
+        HideInfoLanguageChoice(True)
 
         ' The handler is detached while the box is unchecked, so resetting the form does not fire
         ' the check-all logic. It is then reattached for user clicks.

@@ -96,7 +96,7 @@ Partial Public Class Form_Search
         Return MyBuilder.ToString
     End Function
 
-    Private Function GenerateTrdaeMark(ByVal org As Organization) As String
+    Private Function GenerateTradeMark(ByVal org As Organization) As String
         If org.Prop_Trade_Name.Count = 0 Then
             Return ""
         End If
@@ -116,9 +116,9 @@ Partial Public Class Form_Search
         For Each t_key As Utilities.TripleKey(Of Integer) In sortingd.Values
             Dim line As String = "<li>"
 
-            line &= CType(org.Prop_Trade_Name(t_key), MultiLanguageText).Prop_Text(Me.m_OrgInfoDisplayingLan)
+            line &= org.Prop_Trade_Name(t_key).Prop_Text(Me.m_OrgInfoDisplayingLan)
 
-            If (org.Prop_Trade_Name(t_key).Prop_NameMainLang <> CType(org.Prop_Trade_Name(t_key), MultiLanguageText).Prop_Text(Me.m_OrgInfoDisplayingLan)) Then
+            If (org.Prop_Trade_Name(t_key).Prop_NameMainLang <> org.Prop_Trade_Name(t_key).Prop_Text(Me.m_OrgInfoDisplayingLan)) Then
                 line &= String.Format(" ({0}, ", org.Prop_Trade_Name(t_key).Prop_NameMainLang)
             Else
                 line &= " ("
@@ -216,10 +216,10 @@ Partial Public Class Form_Search
         Dim doc As New XmlDocument
         ' With no resolver, DTDs or external entities referenced by photos.xml are not fetched.
         doc.XmlResolver = Nothing
-        Dim logoFs As FileStream = Nothing
+        Dim photoFs As FileStream = Nothing
         Try
             'Open Image file
-            logoFs = File.OpenRead(PhotoImg)
+            photoFs = File.OpenRead(PhotoImg)
             'Open XML file and read all "Photo" elements
             doc.Load(PhotoXML)
             Dim l_XmlNodeList As XmlNodeList = doc.GetElementsByTagName("Photo")
@@ -228,14 +228,14 @@ Partial Public Class Form_Search
                 ' which ends in the catch below.
                 If CInt(xmlNode.ChildNodes(0).InnerText) = firmRegNo Then
                     'ID was found. Extract data. (ID, Offset, Size)
-                    Dim phototStart As Integer = CInt(xmlNode.ChildNodes(1).InnerText)
+                    Dim photoStart As Integer = CInt(xmlNode.ChildNodes(1).InnerText)
                     Dim photoSize As Integer = CInt(xmlNode.ChildNodes(2).InnerText)
                     Dim photoTempPath As String = Path.Combine(Path.GetTempPath(), PhotoPath)
                     If File.Exists(photoTempPath) Then File.Delete(photoTempPath)
                     'Now extract  log into new file.
                     Dim buffer(photoSize - 1) As Byte
-                    logoFs.Seek(phototStart, SeekOrigin.Begin)
-                    logoFs.Read(buffer, 0, photoSize)
+                    photoFs.Seek(photoStart, SeekOrigin.Begin)
+                    photoFs.Read(buffer, 0, photoSize)
                     File.WriteAllBytes(photoTempPath, buffer)
                     result = True
                     Exit For
@@ -247,8 +247,8 @@ Partial Public Class Form_Search
             result = False
         Finally
             'Close Image file
-            If logoFs IsNot Nothing Then
-                logoFs.Close()
+            If photoFs IsNot Nothing Then
+                photoFs.Close()
             End If
         End Try
         Return result
@@ -259,7 +259,7 @@ Partial Public Class Form_Search
         If m_ShowOrganizationInformation = False Then Return
 
         If show_mode = En_ShowInfoMode.SHOW_BROWSE Then
-            Nonsense(False)
+            HideInfoLanguageChoice(False)
         End If
 
         ' The header replaces the whole body, so it must be written before any section that

@@ -398,38 +398,38 @@ Partial Public Class Form_Search
         End If
 
         If Me.CheckBox_Mon.Checked Then
-            sw_SQL_Condition.Append(" AND (working_days.Mon = ").Append(3)
-            sw_SQL_Condition.Append(" OR working_days.Mon = ").Append(2).Append(")")
+            sw_SQL_Condition.Append(" AND (working_days.Mon = ").Append(CInt(Utilities.En_WorkingDayStatus.Working))
+            sw_SQL_Condition.Append(" OR working_days.Mon = ").Append(CInt(Utilities.En_WorkingDayStatus.SemiWorking)).Append(")")
         End If
 
         If Me.CheckBox_Tue.Checked Then
-            sw_SQL_Condition.Append(" AND (working_days.Tue = ").Append(3)
-            sw_SQL_Condition.Append(" OR working_days.Tue = ").Append(2).Append(")")
+            sw_SQL_Condition.Append(" AND (working_days.Tue = ").Append(CInt(Utilities.En_WorkingDayStatus.Working))
+            sw_SQL_Condition.Append(" OR working_days.Tue = ").Append(CInt(Utilities.En_WorkingDayStatus.SemiWorking)).Append(")")
         End If
 
         If Me.CheckBox_Wed.Checked Then
-            sw_SQL_Condition.Append(" AND (working_days.Wed = ").Append(3)
-            sw_SQL_Condition.Append(" OR working_days.Wed = ").Append(2).Append(")")
+            sw_SQL_Condition.Append(" AND (working_days.Wed = ").Append(CInt(Utilities.En_WorkingDayStatus.Working))
+            sw_SQL_Condition.Append(" OR working_days.Wed = ").Append(CInt(Utilities.En_WorkingDayStatus.SemiWorking)).Append(")")
         End If
 
         If Me.CheckBox_Thu.Checked Then
-            sw_SQL_Condition.Append(" AND (working_days.Thu = ").Append(3)
-            sw_SQL_Condition.Append(" OR working_days.Thu = ").Append(2).Append(")")
+            sw_SQL_Condition.Append(" AND (working_days.Thu = ").Append(CInt(Utilities.En_WorkingDayStatus.Working))
+            sw_SQL_Condition.Append(" OR working_days.Thu = ").Append(CInt(Utilities.En_WorkingDayStatus.SemiWorking)).Append(")")
         End If
 
         If Me.CheckBox_Fri.Checked Then
-            sw_SQL_Condition.Append(" AND (working_days.Fri = ").Append(3)
-            sw_SQL_Condition.Append(" OR working_days.Fri = ").Append(2).Append(")")
+            sw_SQL_Condition.Append(" AND (working_days.Fri = ").Append(CInt(Utilities.En_WorkingDayStatus.Working))
+            sw_SQL_Condition.Append(" OR working_days.Fri = ").Append(CInt(Utilities.En_WorkingDayStatus.SemiWorking)).Append(")")
         End If
 
         If Me.CheckBox_Sat.Checked Then
-            sw_SQL_Condition.Append(" AND (working_days.Sat = ").Append(3)
-            sw_SQL_Condition.Append(" OR working_days.Sat = ").Append(2).Append(")")
+            sw_SQL_Condition.Append(" AND (working_days.Sat = ").Append(CInt(Utilities.En_WorkingDayStatus.Working))
+            sw_SQL_Condition.Append(" OR working_days.Sat = ").Append(CInt(Utilities.En_WorkingDayStatus.SemiWorking)).Append(")")
         End If
 
         If Me.CheckBox_Sun.Checked Then
-            sw_SQL_Condition.Append(" AND (working_days.Sun = ").Append(3)
-            sw_SQL_Condition.Append(" OR working_days.Sun = ").Append(2).Append(")")
+            sw_SQL_Condition.Append(" AND (working_days.Sun = ").Append(CInt(Utilities.En_WorkingDayStatus.Working))
+            sw_SQL_Condition.Append(" OR working_days.Sun = ").Append(CInt(Utilities.En_WorkingDayStatus.SemiWorking)).Append(")")
         End If
 
         If Me.TextBox_URL.Text.Trim <> "" AndAlso Me.TextBox_URL.Text <> Ch.g_Translator.TranslateString("<any>", m_CurrentDisplayLang) Then

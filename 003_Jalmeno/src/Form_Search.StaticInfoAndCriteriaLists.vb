@@ -287,7 +287,7 @@ Partial Public Class Form_Search
 
     Private Sub FillSearchCharacteristics()
         FillTradeMarks()
-        FillYeareEstablished()
+        FillYearEstablished()
         FillLegalForm()
         FillWorkersCount()
         FillPrivacyForm()
@@ -301,7 +301,7 @@ Partial Public Class Form_Search
     ''' </summary>
     Private Sub GetSearchCharacteristics()
         GetFillingTradeMarks()
-        GetFillingYeareEstablished()
+        GetFillingYearEstablished()
         GetFillingAddresses()
     End Sub
 
@@ -366,7 +366,7 @@ Partial Public Class Form_Search
         End If
     End Sub
 
-    Private Sub FillYeareEstablished()
+    Private Sub FillYearEstablished()
         ComboBox_YearEstFrom.Items.Clear()
         ComboBox_YearEstTo.Items.Clear()
 
@@ -388,7 +388,7 @@ Partial Public Class Form_Search
         End If
     End Sub
 
-    Private Sub GetFillingYeareEstablished()
+    Private Sub GetFillingYearEstablished()
         ' The query runs only while either bound is 0, so later calls keep the stored range.
         If m_EstablYearMin = 0 OrElse m_EstablYearMax = 0 Then
             ' Years of 0 or less are excluded. If no firm has a year, MIN and MAX are NULL and the
@@ -407,7 +407,7 @@ Partial Public Class Form_Search
         End If
     End Sub
 
-    Private Sub FillYeareEstablished(ByVal i_Full As Boolean)
+    Private Sub FillYearEstablished(ByVal i_Full As Boolean)
         ComboBox_YearEstFrom.Items.Clear()
         ComboBox_YearEstTo.Items.Clear()
 

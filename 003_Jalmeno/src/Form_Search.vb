@@ -78,7 +78,7 @@ Partial Public Class Form_Search
 
 #Region "Functions"
 
-    Private Sub Button_ResetSelected_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_PrintChecked.Click
+    Private Sub Button_PrintChecked_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_PrintChecked.Click
         Dim l_NSelected As Integer = 0
         For Each Org As DataStructuresCS.Organization In Me.m_Organisations
             If Org.Prop_Checked Then
@@ -134,7 +134,7 @@ Partial Public Class Form_Search
         Me.WebBrowser_General.Document.Body.InnerHtml = l_CurrentPageInnerHTML
         Me.m_OrgInfoDisplayingLan = l_OldDisplayingLan
         If Me.DataGridView_SearchResult.SelectedRows.Count = 0 Then
-            Me.Nonsense(True)
+            Me.HideInfoLanguageChoice(True)
         End If
 
         If l_Html <> "" Then

@@ -8,14 +8,14 @@ Public Class Form_Splash
     ''' Starts unset and is set only by the thread-pool work item in Form_Splash_Load, after
     ''' m_SearchForm.LoadInfo returns.
     ''' </summary>
-    Private evnt As New ManualResetEvent(False)
+    Private infoLoaded As New ManualResetEvent(False)
 
     Private Sub PictureBox_AM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_AM.Click
         Me.Cursor = Cursors.WaitCursor
         m_SearchForm.Prop_CurrentDisplayLang = SmartTranslateForm.En_InterfaceLanguages.ARM
         ' Blocks the UI thread until the background LoadInfo has finished. The event is
         ' manual-reset, so once set, any later wait returns at once.
-        evnt.WaitOne()
+        infoLoaded.WaitOne()
         m_SearchForm.Show()
         Me.Cursor = Cursors.Arrow
         Me.Close()
@@ -24,7 +24,7 @@ Public Class Form_Splash
     Private Sub PictureBox_RU_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_RU.Click
         Me.Cursor = Cursors.WaitCursor
         m_SearchForm.Prop_CurrentDisplayLang = SmartTranslateForm.En_InterfaceLanguages.RUS
-        evnt.WaitOne()
+        infoLoaded.WaitOne()
         m_SearchForm.Show()
         Me.Cursor = Cursors.Arrow
         Me.Close()
@@ -33,7 +33,7 @@ Public Class Form_Splash
     Private Sub PictureBox_EN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox_EN.Click
         Me.Cursor = Cursors.WaitCursor
         m_SearchForm.Prop_CurrentDisplayLang = SmartTranslateForm.En_InterfaceLanguages.ENG
-        evnt.WaitOne()
+        infoLoaded.WaitOne()
         m_SearchForm.Show()
         Me.Cursor = Cursors.Arrow
         Me.Close()
@@ -57,8 +57,8 @@ Public Class Form_Splash
                 rec.Height -= 5
                 ' Armenian text is drawn half a point smaller than the others. Hover text is also
                 ' half a point smaller than in the normal state.
-                Dim tmp As Single = IIf(sender Is PictureBox_AM, 10, 10.5)
-                Using uFont As New Font("Arian AMU", tmp, FontStyle.Bold)
+                Dim fontSize As Single = IIf(sender Is PictureBox_AM, 10, 10.5)
+                Using uFont As New Font("Arian AMU", fontSize, FontStyle.Bold)
                     g.DrawString(CType(sender, Control).Tag.ToString, uFont, FontColor, rec, str)
                 End Using
             End Using
@@ -77,8 +77,8 @@ Public Class Form_Splash
                 str.Alignment = StringAlignment.Center
                 str.LineAlignment = StringAlignment.Center
                 rec.Height -= 5
-                Dim tmp As Single = IIf(sender Is PictureBox_AM, 10.5, 11)
-                Using uFont As New Font("Arian AMU", tmp, FontStyle.Bold)
+                Dim fontSize As Single = IIf(sender Is PictureBox_AM, 10.5, 11)
+                Using uFont As New Font("Arian AMU", fontSize, FontStyle.Bold)
                     g.DrawString(CType(sender, Control).Tag.ToString, uFont, FontColor, rec, str)
                 End Using
             End Using
@@ -121,7 +121,7 @@ Public Class Form_Splash
         ThreadPool.QueueUserWorkItem(
                     New WaitCallback(Sub()
                                          m_SearchForm.LoadInfo()
-                                         evnt.Set()
+                                         infoLoaded.Set()
                                      End Sub))
     End Sub
 

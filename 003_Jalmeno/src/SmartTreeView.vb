@@ -7,7 +7,7 @@ Public Class SmartTreeView
     Inherits TreeView
 
     Private m_SearchWord As String = ""
-    Private _SerchStringArray As String() = New String() {}
+    Private _SearchStringArray As String() = New String() {}
     Private Const SB_ENDSCROLL As Integer = 8
     Private Const WM_HSCROLL As Integer = 276
     Private Const WM_VSCROLL As Integer = 277
@@ -77,7 +77,7 @@ Public Class SmartTreeView
 
 
                     Dim isMatch As Boolean = True
-                    For Each find As String In _SerchStringArray
+                    For Each find As String In _SearchStringArray
                         ' isMatch needs every term to be non-empty and present, ignoring case.
                         ' With an empty search array the loop never runs and isMatch stays True.
                         If find = "" OrElse Not sText.ToLower().Contains(find.ToLower()) Then
@@ -124,7 +124,7 @@ Public Class SmartTreeView
                         Dim rgNoSearch As New List(Of CharacterRange)
                         Dim printPartList As New List(Of String)
                         ' caut toate cuvintele cautate
-                        For Each term As String In _SerchStringArray
+                        For Each term As String In _SearchStringArray
                             ' caut seeItem pt 
                             Dim seInx As Integer = seeItem.ToLower().IndexOf(term.ToLower())
                             While seInx >= 0 AndAlso seInx + 1 < seeItem.Length
@@ -135,7 +135,7 @@ Public Class SmartTreeView
 
                         Dim lsTerm As New List(Of String)
                         Dim lsTermToSort As New List(Of String)
-                        For Each term As String In _SerchStringArray
+                        For Each term As String In _SearchStringArray
                             Dim inx As Integer = seeItem.ToLower().IndexOf(term.ToLower())
                             ' cat timp gasesc cuvantul caut
                             While inx >= 0 AndAlso inx < seeItem.Length
@@ -413,7 +413,7 @@ Public Class SmartTreeView
     End Property
 
 
-    Private Function comparare(ByVal s1 As String, ByVal s2 As String) As Integer
+    Private Function CompareByLengthDescending(ByVal s1 As String, ByVal s2 As String) As Integer
         ' Compares s2 to s1, so longer strings sort first.
         Return s2.Length.CompareTo(s1.Length)
     End Function
@@ -421,14 +421,14 @@ Public Class SmartTreeView
 
     Public Property Prop_SearchArray() As String()
         Get
-            Return _SerchStringArray
+            Return _SearchStringArray
         End Get
         Set(ByVal Value As String())
-            _SerchStringArray = Value
+            _SearchStringArray = Value
             ' Sorts longest term first, so in the overlap pass below a longer match claims its
             ' characters before a shorter term that starts at the same place. This sorts the
             ' caller's array too, because the setter keeps that array and does not copy it.
-            Array.Sort(_SerchStringArray, New Comparison(Of String)(AddressOf comparare))
+            Array.Sort(_SearchStringArray, New Comparison(Of String)(AddressOf CompareByLengthDescending))
         End Set
     End Property
 End Class

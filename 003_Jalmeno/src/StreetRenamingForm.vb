@@ -64,7 +64,7 @@ Public Class StreetRenamingForm
     SmartTranslateForm.Ch.g_Translator.TranslateMe(Me)
   End Sub
 
-  Private Sub Button_CloseForm_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_CloseForm.Click
+  Private Sub Button_CloseForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_CloseForm.Click
     Me.DialogResult = Windows.Forms.DialogResult.OK
   End Sub
 
