@@ -8,7 +8,7 @@ Imports SmartTranslateForm
 Partial Public Class Form_Search
     Inherits System.Windows.Forms.Form
 
-#Region "Declarationa"
+#Region "Declarations"
 
     Private Function SQLTextFilter(ByVal i_Str As String) As String
         ' Single quotes are doubled so the value can sit inside a quoted SQL literal. For example,

@@ -52,12 +52,12 @@ Public Class SmartTreeNodePart
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
         If (TypeOf obj Is SmartTreeNodePart) Then
-            Dim i_range As SmartTreeNodePart = obj
-            Dim x1 As Integer = Me.m_range.First.CompareTo(i_range.m_range.First)
+            Dim other As SmartTreeNodePart = obj
+            Dim x1 As Integer = Me.m_range.First.CompareTo(other.m_range.First)
             If (x1 <> 0) Then
                 Return x1
             Else
-                Return i_range.m_range.Length.CompareTo(Me.m_range.Length)
+                Return other.m_range.Length.CompareTo(Me.m_range.Length)
             End If
         Else
             Throw New ArgumentException("object is not a SmartTreeNodePart")
